@@ -98,6 +98,43 @@ Partial Module Module1
     Public ArizaPenNo As Integer
     Public ElleBesleme As Boolean
     Public ZamanAsimiStr As String
+    Public ZamanAsimi As TimeSpan
+    Public hSkDevice As Integer
+    Public SQLBaglantisiY As New System.Data.SqlClient.SqlConnection
+    Public OracleBaglantisi As Oracle.DataAccess.Client.OracleConnection
+    Public SQLKullan As Boolean
+    Public OracleKullan As Boolean
+    Public SQLPassword As String
+    Public SQLSurumu As String
+    Public InsertKomutu As String
+    Public DogrulamaTablosu As String
+    Public DogrulamaAlani As String
+    Public Combo5ten As Boolean
+    Public AyarDosyaAdi As String
+    Public AyarlarIceriden As Boolean
+    Public Optikler(,) As String
+    Public omr_dosya As String
+    Public ToplamFmtSayaci As Integer
+    Public DAdi(,) As String
+    Public DogrulanacakAlan(,) As String
+    Public Duracaz(,) As String
+    Public ParcaSayac() As Integer
+    Public FMTdeDogrulamaVar() As Boolean
+    Public KosulSaglandi() As Boolean
+    Public ToplamBarkodSayisi() As Integer
+    Public Markings2() As Byte
+    Public no_problem As Boolean
+    Public DursunKarari As Boolean
+    Public TepsiKarari As Boolean
+    Public Durbakiim As Integer
+    Public ArkaYuz As Integer
+    Public sifir12 As String
+    Public Printeri As Integer
+    Public ElYazisiKullanilsin As Boolean
+    Public ElYazisiDursun As Boolean
+    Public Demomu As Integer
+    Public Sifre As String
+    Public GeriDonus As String
 
     ''' <summary>
     ''' Writes every reader setting to a file in AnaFolderAdi, one value per line. Values carry no

@@ -17,6 +17,10 @@ Partial Module Module1
     Public OnKirmizi() As Single
     Public OnYesil() As Single
     Public OnMavi() As Single
+    Declare Ansi Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
+    Declare Ansi Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
+    Declare Function OMR_SendData Lib "SkDvSrSeries.dll" (ByRef buffer As Byte, ByRef length As Integer) As Integer
+    Declare Function OMR_ReceiveData Lib "SkDvSrSeries.dll" (ByRef buffer As Byte, ByRef length As Integer) As Integer
 
     Sub RenkAyarla()
 

@@ -725,4 +725,23 @@ Public Sub AyarKaydet(ByVal dosyaadiayar As String)
 
     End Sub
 
+    ''' <summary>
+    ''' Turns the letters that Turkish text shows when read in the Western code page back into
+    ''' Turkish letters. Length and every other character stay as they are.
+    ''' </summary>
+    Public Function TurkceyeCevir(ByVal gelen As String) As String
+        Dim i As Integer
+        For i = 1 To Len(gelen)
+            Select Case Mid(gelen, i, 1)
+                Case "Ð" : Mid(gelen, i, 1) = "Ğ"
+                Case "ð" : Mid(gelen, i, 1) = "ğ"
+                Case "Ý" : Mid(gelen, i, 1) = "İ"
+                Case "ý" : Mid(gelen, i, 1) = "ı"
+                Case "Þ" : Mid(gelen, i, 1) = "Ş"
+                Case "þ" : Mid(gelen, i, 1) = "ş"
+            End Select
+        Next
+        TurkceyeCevir = gelen
+    End Function
+
 End Module
