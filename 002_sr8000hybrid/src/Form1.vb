@@ -19,6 +19,13 @@ Partial Friend Class Form1
 
 	Dim CallBack As FN_SK_DV_CONTFEED_CALLBACK = AddressOf ContFeed_Callback
 
+	' Print-eject call-back, once per sheet: print the sample's string, neither stop nor reject.
+	Private Sub ContFeed_Callback(ByVal iSheetNumber As Integer, ByRef pPrintEject As SK_DV_REQ_PRINT_EJECT, ByVal lpParameter As Integer)
+		pPrintEject.iStop = 0
+		pPrintEject.iPrint = 1
+		pPrintEject.iReject = 0
+		pPrintEject.szString = "ABCDEFG".PadRight(42, Chr(0)).ToCharArray()
+	End Sub
 
 	''' <summary>
 	''' Zero means no device is open; every close path sets it back to zero.
@@ -269,6 +276,8 @@ ErrorExit:
 		If (iRet) Then
 			Label_Status.Text = "Status:0x" & Hex(iRet)
 			MsgBox("Status:0x" & Hex(iRet), MsgBoxStyle.Critical, szMsg)
+			Command_Cancel.Enabled = False
+			Command_RunContFeed.Enabled = True
 		End If
 
 	End Sub
