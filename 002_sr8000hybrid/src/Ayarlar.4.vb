@@ -53,6 +53,32 @@ Partial Class Ayarlar
         ComboBox1.SelectedIndex = nerdeyim
     End Sub
 
+    ''' <summary>
+    ''' Reads back the templates saklabakim writes (ten rows of ten values, each followed by " - ")
+    ''' and lists the ten slots in ComboBox1 and ComboBox2; a slot with no number gets its row.
+    ''' </summary>
+    Private Sub optiklerOku()
+        On Error Resume Next
+        ComboBox1.Items.Clear()
+        ComboBox2.Items.Clear()
+        If Dir("optikler.ini") <> "" Then
+            FileOpen(2, "optikler.ini", OpenMode.Input)
+            For i = 1 To 10
+                If EOF(2) Then Exit For
+                Dim alan() As String = Split(LineInput(2), " - ")
+                For s = 1 To 10
+                    Optikler(i, s) = alan(s - 1)
+                Next s
+            Next i
+            FileClose(2)
+        End If
+        For i = 1 To 10
+            If Optikler(i, 1) = "" Then Optikler(i, 1) = i
+            ComboBox1.Items.Add(Optikler(i, 1) & " - " & Optikler(i, 2))
+            ComboBox2.Items.Add(Optikler(i, 1) & " - " & Optikler(i, 2))
+        Next i
+    End Sub
+
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         On Error Resume Next
@@ -129,6 +155,7 @@ Partial Class Ayarlar
             boşmuydu = True
         End If
         AyarYukle("markreader.ini")
+        optiklerOku()
 
         If boşmuydu Then
             Sek_Oku.ComboBox1.Text = ""

@@ -564,6 +564,7 @@ PP23:
         ' The index is kept so that Picture1_MouseUp can apply the same foreground choice again
         ' after a new background colour is picked.
         EskiIndex = Index
+        OnRenkID(HangiRenk) = Index
         RenkAyarla()
     End Sub
     Private Sub _Option2_0_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton60.CheckedChanged

@@ -1304,6 +1304,7 @@ Partial Module Module1
                 ' black, 2 yellow (255,255,0), 3 blue, 4 red. Any other code leaves
                 ' OnKirmizi/OnYesil/OnMavi(1) unchanged. CInt rounds, so "2.6" becomes 3 and
                 ' selects blue.
+                OnRenkID(1) = CInt(Val(deger))
                 Select Case CInt(Val(deger))
                     Case 0
                         OnKirmizi(1) = 255
@@ -1346,6 +1347,7 @@ Partial Module Module1
             deger = LineInput(29)
             If Err.Number <> 0 Then
             Else
+                OnRenkID(2) = CInt(Val(deger))
                 Select Case CInt(Val(deger))
                     Case 0
                         OnKirmizi(2) = 255
@@ -1386,6 +1388,7 @@ Partial Module Module1
             deger = LineInput(29)
             If Err.Number <> 0 Then
             Else
+                OnRenkID(3) = CInt(Val(deger))
                 Select Case CInt(Val(deger))
                     Case 0
                         OnKirmizi(3) = 255

@@ -480,6 +480,9 @@ AcikAnahtarOku:
 
         ' Retrieve a DataTable containing the available instances of SQL Server.
         Dim table As DataTable = instance.GetDataSources()
+        ' When the enumerator fails there is no table, and Resume Next would step into the loop
+        ' and add one empty entry instead of the fallback below.
+        If table Is Nothing Then table = New DataTable
 
         ' Clear all available items in ComboBox4.
         Ayarlar.ComboBox4.Items.Clear()

@@ -21,10 +21,10 @@ Public Class StartTests
         Module1.AnaFolderAdi = Path.Combine(Path.GetTempPath(), "sr8000start")
         Directory.CreateDirectory(Module1.AnaFolderAdi)
         MyProject.Forms.Ayarlar.Text1.Text = "dat"
-        f.TextBox2.Text = "25"
+        Module1.OkumaAdedi = 25
         Module1.AyarKaydet("markreader.ini")
         Assert.True(File.Exists(Path.Combine(Module1.AnaFolderAdi, "markreader.ini")))
-        Module1.Uzanti = "" : f.TextBox2.Text = "" : MyProject.Forms.Ayarlar.Text1.Text = ""
+        Module1.Uzanti = "" : Module1.OkumaAdedi = 0 : f.TextBox2.Text = "" : MyProject.Forms.Ayarlar.Text1.Text = ""
         Module1.AyarYukle("markreader.ini")
         Assert.Equal("dat", Module1.Uzanti)
         Assert.Equal("dat", MyProject.Forms.Ayarlar.Text1.Text)
