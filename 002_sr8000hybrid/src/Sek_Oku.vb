@@ -128,10 +128,207 @@ Public Class Sek_Oku
     End Sub
 
     ''' <summary>
-    ''' Lets the user pick a format file and loads it (issue "Format file and Read").
+    ''' Lets the user pick a format file in fmt_yol and loads it; omr_dosya stays "" when cancelled.
     ''' </summary>
     Public Sub OMR_Ac()
+        Dim Dialog As New OpenFileDialog
+        Dialog.Filter = "FMT Dosyaları (*.fmt)|*.fmt|All Files (*.*)|*.*"
+        Dialog.InitialDirectory = fmt_yol
+        omr_dosya = ""
+        If Dialog.ShowDialog() = DialogResult.OK Then FmtYukle(Dialog.FileName)
     End Sub
+
+    ''' <summary>
+    ''' Loads a format file. Values are separated by ";". A line "FMT;image parts;timing marks"
+    ''' starts each format; each line of 23 values after it is one field, in the order assigned
+    ''' below. Other lines are skipped.
+    ''' </summary>
+    Friend Sub FmtYukle(ByVal dosya As String)
+        Dim satirlar() As String = IO.File.ReadAllLines(dosya)
+        Dim F As Integer = 0, n As Integer, m As Integer = satirlar.Length
+        ToplamFmtSayaci = satirlar.Count(Function(s) s.StartsWith("FMT;"))
+        ReDim RowCounts(ToplamFmtSayaci), ParcaSayac(ToplamFmtSayaci), FMTdeDogrulamaVar(ToplamFmtSayaci), TimMarkSayi(ToplamFmtSayaci)
+        ReDim DAdi(ToplamFmtSayaci, m), Goster(ToplamFmtSayaci, m), PSekil(ToplamFmtSayaci, m), VerticalFills(ToplamFmtSayaci, m), OnArka(ToplamFmtSayaci, m)
+        ReDim Dsat1(ToplamFmtSayaci, m), Dsat2(ToplamFmtSayaci, m), Dsut1(ToplamFmtSayaci, m), Dsut2(ToplamFmtSayaci, m), Density1(ToplamFmtSayaci, m), Density2(ToplamFmtSayaci, m)
+        ReDim SatInterval(ToplamFmtSayaci, m), SutInterval(ToplamFmtSayaci, m), Konv(ToplamFmtSayaci, m), UZUN(ToplamFmtSayaci, m), DAnaliz(ToplamFmtSayaci, m), Esik(ToplamFmtSayaci, m)
+        ReDim Param1(ToplamFmtSayaci, m), Param2(ToplamFmtSayaci, m), Sabit(ToplamFmtSayaci, m), Artan(ToplamFmtSayaci, m), DogrulanacakAlan(ToplamFmtSayaci, m), Duracaz(ToplamFmtSayaci, m), Cozum(ToplamFmtSayaci, m)
+        For Each satir In satirlar
+            Dim d() As String = Split(satir, ";")
+            If d(0) = "FMT" And UBound(d) >= 2 Then
+                F = F + 1
+                RowCounts(F) = 1
+                ParcaSayac(F) = Val(d(1)) + 1
+                TimMarkSayi(F) = Val(d(2))
+            ElseIf F > 0 And UBound(d) >= 22 Then
+                n = RowCounts(F)
+                RowCounts(F) = n + 1
+                DAdi(F, n) = d(0) : Goster(F, n) = d(1) : PSekil(F, n) = d(2) : VerticalFills(F, n) = d(3) : OnArka(F, n) = d(4)
+                Dsat1(F, n) = Val(d(5)) : Dsat2(F, n) = Val(d(6)) : Dsut1(F, n) = Val(d(7)) : Dsut2(F, n) = Val(d(8))
+                Density1(F, n) = Val(d(9)) : Density2(F, n) = Val(d(10)) : SatInterval(F, n) = Val(d(11)) : SutInterval(F, n) = Val(d(12))
+                Konv(F, n) = d(13) : UZUN(F, n) = Val(d(14)) : DAnaliz(F, n) = d(15) : Esik(F, n) = d(16) : Param1(F, n) = d(17) : Param2(F, n) = d(18)
+                Sabit(F, n) = d(19) : Artan(F, n) = d(20) : DogrulanacakAlan(F, n) = d(21) : Duracaz(F, n) = d(22)
+                If d(21) = "1" Then FMTdeDogrulamaVar(F) = True
+            End If
+        Next
+        omr_dosya = dosya
+        fmt_adi = IO.Path.GetFileName(dosya)
+        ComboBox1.Text = fmt_adi
+    End Sub
+
+    ''' <summary>
+    ''' Read: loads a format when none is loaded, then feeds the hopper continuously as Form1 does and
+    ''' decodes, checks and hands on each sheet. Runs on this thread, as the checks ask the operator.
+    ''' </summary>
+    Private Sub Button2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
+        If omr_dosya = "" Then OMR_Ac()
+        If omr_dosya = "" Then Exit Sub
+        DursunKarari = False
+        TepsiKarari = False
+        Durbakiim = 0
+        Dim MarkConf As SK_DV_MARK_CONF
+        Dim ImgConf As New SK_DV_IMAGE_CONF_EX
+        Dim BcrConf As New SK_DV_OPT_BCR_CONF_EX
+        Dim iRet As Integer = SkDv_OpenSingle(hSkDevice)
+        If iRet = 0 Then iRet = SkDv_ReqInit(hSkDevice)
+        If iRet = 0 Then iRet = SkDv_GetMarkConf(hSkDevice, MarkConf)
+        MarkConf.iBackSideReading = 1
+        MarkConf.iColumns = 48
+        If iRet = 0 Then iRet = SkDv_SetMarkConf(hSkDevice, MarkConf)
+        If iRet = 0 Then iRet = SkDv_GetImageConfEx(hSkDevice, ImgConf)
+        If iRet = 0 Then
+            ImgConf.Face(0).iEnable = 1
+            ImgConf.Face(0).iEncoder = 2
+            iRet = SkDv_SetImageConfEx(hSkDevice, ImgConf)
+        End If
+        If iRet = 0 Then iRet = SkDv_GetBcrConfEx(hSkDevice, BcrConf)
+        BcrConf.iScanningSide = IIf(BarkodVar, 3, 0)
+        If iRet = 0 Then iRet = SkDv_SetBcrConfEx(hSkDevice, BcrConf)
+        If iRet = 0 Then iRet = SkDv_ReqContFeedSheet(hSkDevice, 3328, 1)
+        If iRet = 0 Then
+            Button2.Enabled = False
+            Try
+                Do While SkDv_IsContFeedDataFinished(hSkDevice) = 0
+                    If SkDv_ExistDoneData(hSkDevice) <> 0 Then KagitOku()
+                    Application.DoEvents()
+                Loop
+            Catch ex As Exception
+                SkDv_ReqContFeed_Cancel(hSkDevice)
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
+            End Try
+            Button2.Enabled = True
+        End If
+        If hSkDevice Then
+            SkDv_Close(hSkDevice)
+            hSkDevice = 0
+        End If
+        If iRet Then MsgBox("Status:0x" & Hex(iRet), MsgBoxStyle.Critical)
+    End Sub
+
+    ''' <summary>
+    ''' One sheet: marks of both faces (48 cells a row), barcodes, the front image; then isaretcoz and
+    ''' GosterKontrol for every format. Only a sheet that passes them all is handed on.
+    ''' </summary>
+    Private Sub KagitOku()
+        Dim Bilgi As New SK_DV_MARK_INFO
+        Dim Boyut As Integer = 7440
+        Dim Tip As Byte, Tampon(288) As Byte, Sayi As Integer
+        SkDv_PrepareContData(hSkDevice)
+        ReDim MarkingsOn(7440), MarkingsArka(7440), Barkod10lu(50)
+        SkDv_GetContDataMarks(hSkDevice, 1, Bilgi, MarkingsArka(0), Boyut)
+        Boyut = 7440
+        SkDv_GetContDataMarks(hSkDevice, 0, Bilgi, MarkingsOn(0), Boyut)
+        MarkInfo.rows = Bilgi.iRows
+        MarkInfo.columns = Bilgi.iColumns
+        If BarkodVar Then SkDv_GetContDataBarcodesCount(hSkDevice, Sayi)
+        For i = 1 To Math.Min(Sayi, 50)
+            Boyut = 288
+            If SkDv_GetContDataBarcodesData(hSkDevice, i, Tip, Tampon(0), Boyut) = 1 Then Barkod10lu(i) = System.Text.Encoding.Default.GetString(Tampon, 0, Boyut)
+        Next
+        Dim Resim As String = AnaFolderAdi & "\okunan.jpg"
+        IO.File.Delete(Resim)
+        SkDv_SaveContJpegImage(hSkDevice, 0, Resim)
+        SkDv_GetContDataSheetResult(hSkDevice, New SK_SHEET_RESULT With {.iTmCount = New Integer(1) {}})
+        Dim Gecti As Boolean = True
+        For F = 1 To ToplamFmtSayaci
+            FmtSayaci = F
+            isaretcoz()
+            If GosterKontrol() = 1 Or Not no_problem Then Gecti = False
+        Next
+        If Gecti Then Aktar(Resim)
+        If DursunKarari Or Durbakiim = 1 Then SkDv_ReqContFeed_Cancel(hSkDevice)
+    End Sub
+
+    ''' <summary>
+    ''' Hands a sheet on: a line in the data file (fields fitted to UZUN, or joined by Ayrac), a row
+    ''' in Grid1 and, when a database is in use, InsertKomutu with the fields, the image parts, the
+    ''' reading time and the whole image as its columns ask.
+    ''' </summary>
+    Private Sub Aktar(ByVal Resim As String)
+        Dim Satir As String = ""
+        Dim Degerler As New List(Of Object)
+        For F = 1 To ToplamFmtSayaci
+            For n = 1 To RowCounts(F) - 1
+                If AyracKullanilsin Then
+                    Satir = Satir & IIf(Degerler.Count > 0, Ayrac, "") & Cozum(F, n)
+                Else
+                    Satir = Satir & Microsoft.VisualBasic.Left(Cozum(F, n) & Space(UZUN(F, n)), UZUN(F, n))
+                End If
+                Degerler.Add(Cozum(F, n) & "")
+            Next
+        Next
+        IO.File.AppendAllText(ver_yol & "\" & TextBox1.Text & "." & Uzanti, Satir & vbCrLf)
+        Grid1.Cols = Degerler.Count
+        Grid1.Rows = Grid1.Rows + 1
+        For i = 0 To Degerler.Count - 1
+            Grid1.CellText(Grid1.Rows - 1, i) = Degerler(i)
+        Next
+        If Not (SQLKullan Or OracleKullan) Then Exit Sub
+        Dim Jpeg() As Byte = Nothing
+        If IO.File.Exists(Resim) Then Jpeg = IO.File.ReadAllBytes(Resim)
+        Dim k As Integer = 0
+        For F = 1 To ToplamFmtSayaci
+            For d = 1 To ParcaSayac(F) - 1
+                Degerler.Add(Parca(Jpeg, k))
+                k = k + 1
+            Next
+        Next
+        If InStr(InsertKomutu, "OkumaZamani") Then Degerler.Add(Now)
+        If InStr(InsertKomutu, "TumResim") Then Degerler.Add(If(Jpeg, DBNull.Value))
+        If SQLKullan Then
+            Dim Komut As New SqlClient.SqlCommand(InsertKomutu, SQLBaglantisiY)
+            For i = 0 To Degerler.Count - 1
+                Dim p = Komut.Parameters.AddWithValue("@SQLALAN" & (i + 1), Degerler(i))
+                If IsDBNull(Degerler(i)) Then
+                    p.SqlDbType = SqlDbType.VarBinary
+                    p.Size = -1
+                End If
+            Next
+            Komut.ExecuteNonQuery()
+        End If
+        If OracleKullan Then
+            Dim Komut As New Oracle.DataAccess.Client.OracleCommand(InsertKomutu, OracleBaglantisi)
+            For i = 0 To Degerler.Count - 1
+                Komut.Parameters.Add("SQLALAN" & (i + 1), Degerler(i))
+            Next
+            Komut.ExecuteNonQuery()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Image part k as JPEG bytes, cut from the sheet image by crop region k: left=top=width=height
+    ''' in pixels, a width or height of 0 reaching the image's edge. DBNull without an image or region.
+    ''' </summary>
+    Private Function Parca(ByVal Jpeg() As Byte, ByVal k As Integer) As Object
+        If Jpeg Is Nothing Or k >= CropSayaci Then Return DBNull.Value
+        Using Sayfa As New Bitmap(New IO.MemoryStream(Jpeg)), Kesit As New IO.MemoryStream
+            Dim x As Integer = Parcalanacak(k, 1, 0), y As Integer = Parcalanacak(k, 1, 1)
+            Dim w As Integer = Parcalanacak(k, 1, 2), h As Integer = Parcalanacak(k, 1, 3)
+            If w = 0 Then w = Sayfa.Width - x
+            If h = 0 Then h = Sayfa.Height - y
+            Sayfa.Clone(New Rectangle(x, y, w, h), Imaging.PixelFormat.Format24bppRgb).Save(Kesit, Imaging.ImageFormat.Jpeg)
+            Return Kesit.ToArray()
+        End Using
+    End Function
 
     Private Sub Button4_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button4.Click
         Ayarlar.Show()
@@ -150,7 +347,7 @@ Public Class Sek_Oku
     End Sub
 
     Private Sub MenuSifreAl_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuSifreAl.Click
-        SifreAl.ShowDialog()
+        SifreAl.Show()
     End Sub
 
     Private Sub MenuTarayici_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuTarayici.Click

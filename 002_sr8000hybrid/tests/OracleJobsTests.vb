@@ -1,0 +1,194 @@
+Imports System.Data
+Imports System.Linq
+Imports Oracle.DataAccess.Client
+Imports sr8000hybrid.My
+
+' The settings window's jobs through the database client replacement (issue 5), on SQLite files
+' in a temporary folder named by SR8000_DB_DIR; the service is OKUMA.
+<Collection("Program")>
+Public Class OracleJobsTests
+    Private Shared ReadOnly Klasor As String = Hazirla()
+
+    Private Shared Function Hazirla() As String
+        Dim k = Path.Combine(Path.GetTempPath(), "oraclejobs" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(k)
+        File.WriteAllBytes(Path.Combine(k, "OKUMA.db"), {})
+        Environment.SetEnvironmentVariable("SR8000_DB_DIR", k)
+        Return k
+    End Function
+
+    ' Runs a statement straight on the service, to set up what a job reads.
+    Private Shared Function Ora(komut As String, ParamArray degerler As Object()) As Integer
+        Dim c As New OracleConnection("Data Source=(DESCRIPTION=(CONNECT_DATA=(SERVICE_NAME=OKUMA)))")
+        c.Open()
+        Dim cmd As New OracleCommand(komut, c)
+        For i = 0 To degerler.Length - 1
+            cmd.Parameters.Add("SQLALAN" & (i + 1), degerler(i))
+        Next
+        Dim sonuc As Integer = 0
+        If komut.StartsWith("Select") Then
+            Using dr = cmd.ExecuteReader()
+                While dr.Read() : sonuc += 1 : End While
+            End Using
+        Else
+            cmd.ExecuteNonQuery()
+        End If
+        c.Close()
+        Return sonuc
+    End Function
+
+    ' Answers the next modal dialogs in turn: a button's text, after "Button=text" first types the
+    ' text into the input box or file name box. Each dialog's message goes into the list returned.
+    Private Shared Function Yanitla(ParamArray yanitlar As String()) As List(Of String)
+        Dim goruldu As New List(Of String), sira As New Queue(Of String)(yanitlar), bitti As New HashSet(Of Form)
+        Dim t As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler t.Tick,
+            Sub()
+                Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso Not bitti.Contains(x))
+                If f Is Nothing OrElse sira.Count = 0 Then Return
+                bitti.Add(f)
+                Dim m = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                goruldu.Add(If(m IsNot Nothing, CStr(m.GetValue(f)), f.Text))
+                Dim y = sira.Dequeue().Split({"="c}, 2)
+                If y.Length = 2 Then
+                    f.Controls.Cast(Of Control)().First(Function(c) TypeOf c Is TextBox OrElse TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown).Text = y(1)
+                End If
+                f.Controls.OfType(Of Button)().First(Function(b) b.Text = y(0)).PerformClick()
+                If sira.Count = 0 Then t.Stop()
+            End Sub
+        t.Start()
+        Return goruldu
+    End Function
+
+    ' Opens the settings window of the running program on its Oracle tab and connects.
+    Private Shared Function Baglan(Optional servis As String = "OKUMA") As Ayarlar
+        MyProject.Forms.Sek_Oku.Show()
+        Dim f = MyProject.Forms.Ayarlar
+        f.Show()
+        f.TabControl1.SelectedIndex = 4
+        Application.DoEvents()
+        f.ComboBox13.Text = "localhost"
+        f.TextBox60.Text = "1521"
+        f.TextBox61.Text = servis
+        f.TextBox59.Text = "okur"
+        f.TextBox58.Text = "gizli"
+        f.Button9.PerformClick()
+        Return f
+    End Function
+
+    Private Shared Function Sutunlar(tablo As String) As String()
+        Dim sonuc As New List(Of String)
+        Using dr = New OracleCommand("Select * from " & tablo, Module1.OracleBaglantisi).ExecuteReader()
+            For i = 0 To dr.FieldCount - 1
+                sonuc.Add(dr.GetName(i) & " " & dr.GetDataTypeName(i))
+            Next
+        End Using
+        Return sonuc.ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Button9ListsTheUsersTablesAndShowsTheValidationBoxes()
+        Ora("CREATE TABLE Sinif(AD VARCHAR2(10))")
+        Dim f = Baglan()
+        Assert.Equal(ConnectionState.Open, Module1.OracleBaglantisi.State)
+        Assert.Contains("SINIF", f.ComboBox11.Items.Cast(Of String)())
+        Assert.Equal(f.ComboBox11.Items.Cast(Of String)(), f.ComboBox10.Items.Cast(Of String)())
+        Assert.True(f.ComboBox9.Visible And f.ComboBox10.Visible And f.Label63.Visible And f.Label64.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub Button9WithAnUnknownServiceShowsTheMessage()
+        Dim goruldu = Yanitla("OK")
+        Baglan("YOK")
+        Assert.Contains("YOK.db", goruldu.Single())
+    End Sub
+
+    <Fact>
+    Public Sub Button15CreatesTheResultsTableFromTheFormatAndRecreatesAnExistingOne()
+        Dim fmt = Path.Combine(Klasor, "sinav.fmt")
+        File.WriteAllLines(fmt, {"FMT;1;10", "Öğrenci No;Y;;GA;1;1;10;46;48;4;15;1;1;0123456789;5;0;1;;;;;0;", "Ad;Z;;AG;1;1;10;1;5;4;15;1;1;ABCDE;10;0;1;;;;;0;"})
+        Dim f = Baglan()
+        Yanitla("Open=" & fmt, "OK=Sonuç")
+        f.Button15.PerformClick()
+        Assert.True(Module1.OracleKullan)
+        Assert.Equal({"Ogrenci_No VARCHAR2", "Ad VARCHAR2", "resim1 BLOB"}, Sutunlar("Sonuc"))
+        Assert.Equal("INSERT INTO Sonuc(Ogrenci_No, Ad, resim1)  VALUES (:SQLALAN1, :SQLALAN2, :SQLALAN3)", Module1.InsertKomutu)
+        Ora(Module1.InsertKomutu, "12345", "Ali", New Byte() {1})
+
+        Dim goruldu = Yanitla("Open=" & fmt, "OK=Sonuç", "Yes")
+        f.Button15.PerformClick()
+        Assert.EndsWith("Bu tablo silinip tekrar yaratılsın mı?", goruldu(2))
+        Assert.Equal(0, Ora("Select * from Sonuc"))
+    End Sub
+
+    <Fact>
+    Public Sub Button14ShowsAtMost100RowsWithPictures()
+        Ora("CREATE TABLE Liste(NO VARCHAR2(5), AD VARCHAR2(10), resim1 blob)")
+        Dim png As New MemoryStream
+        Using b As New Bitmap(4, 4)
+            b.Save(png, Imaging.ImageFormat.Png)
+        End Using
+        For i = 1 To 101
+            Ora("INSERT INTO Liste VALUES (:SQLALAN1, :SQLALAN2, :SQLALAN3)", i.ToString(), "Ali", png.ToArray())
+        Next
+        Dim f = Baglan()
+        f.ComboBox11.SelectedItem = "LISTE"
+        f.Button14.PerformClick()
+        Dim g As DataGridView = f.Grid2
+        Assert.Equal(100, g.RowCount)
+        Assert.Equal("AD", g.Columns(1).HeaderText)
+        Assert.Equal("Ali", CStr(g(1, 99).Value))
+        Assert.IsAssignableFrom(Of Image)(g(2, 0).Value)
+    End Sub
+
+    <Fact>
+    Public Sub ComboBox10ListsTheColumnsOfTheChosenTable()
+        Ora("CREATE TABLE Dersler(KOD VARCHAR2(5), ACIKLAMA VARCHAR2(20))")
+        Dim f = Baglan()
+        f.ComboBox10.SelectedItem = "DERSLER"
+        Assert.Equal({"KOD", "ACIKLAMA"}, f.ComboBox9.Items.Cast(Of String)().ToArray())
+    End Sub
+
+    ' A sheet whose first field is marked for validation, looked up in a table's KOD column.
+    Private Shared Function Dogrula(deger As String, ciftTepsi As Boolean) As Integer
+        Static sayac As Integer
+        sayac += 1
+        Dim tablo = "KODLAR" & sayac
+        Ora("CREATE TABLE " & tablo & "(KOD VARCHAR2(5))")
+        Ora("INSERT INTO " & tablo & " VALUES (:SQLALAN1)", "A1234")
+        Dim f = Baglan()
+        f.ComboBox10.SelectedItem = tablo
+        Module1.SQLKullan = False
+        Module1.OracleKullan = True
+        f.Command4.PerformClick()
+        Assert.Equal("KOD", Module1.DogrulamaAlani)
+        Module1.omr_dosya = "sinav.fmt"
+        Module1.ToplamFmtSayaci = 1 : Module1.FmtSayaci = 1
+        ReDim Module1.RowCounts(1) : Module1.RowCounts(1) = 2
+        ReDim Module1.DAdi(1, 1), Module1.UZUN(1, 1), Module1.Goster(1, 1), Module1.Cozum(1, 1), Module1.DogrulanacakAlan(1, 1)
+        Module1.DAdi(1, 1) = "Kod" : Module1.UZUN(1, 1) = 5 : Module1.Goster(1, 1) = ""
+        Module1.DogrulanacakAlan(1, 1) = "1" : Module1.Cozum(1, 1) = deger
+        Module1.CiftCikisTepsisiVar = ciftTepsi
+        Return Module1.GosterKontrol()
+    End Function
+
+    <Fact>
+    Public Sub GosterKontrolPassesAValueFoundInTheValidationTable()
+        Assert.Equal(0, Dogrula("A1234", True))
+        Assert.True(Module1.no_problem)
+    End Sub
+
+    <Fact>
+    Public Sub GosterKontrolFailsAValueMissingFromTheValidationTable()
+        Assert.Equal(0, Dogrula("B9999", True))
+        Assert.False(Module1.no_problem)
+    End Sub
+
+    <Fact>
+    Public Sub GosterKontrolWithOneTrayAsksAndRejectsTheSheetWhenTold()
+        Dim goruldu = Yanitla("No", "Yes")
+        Assert.Equal(1, Dogrula("B9999", False))
+        Assert.False(Module1.no_problem)
+        Assert.Equal("Hatalı kodlanan alan var (Kod)! Kaydedilsin mi?", goruldu(0))
+    End Sub
+End Class

@@ -1,0 +1,124 @@
+Imports sr8000hybrid.My
+
+<Collection("Program")>
+Public Class ReadTests
+    Implements IDisposable
+    Private ReadOnly Boxes As New List(Of String)
+    Private WithEvents BoxCloser As New Timer With {.Interval = 50, .Enabled = True}
+    Private Shared ReadOnly Ornek As String = Path.Combine(MyProject.Application.Info.DirectoryPath, "ornek.fmt")
+    Private Shared ReadOnly Temp As String = Path.Combine(Path.GetTempPath(), "sr8000read")
+
+    Public Sub New()
+        If Directory.Exists(Temp) Then Directory.Delete(Temp, True)
+        Directory.CreateDirectory(Temp)
+        Module1.Bosluk = " " : Module1.Hatali = "*"
+        Module1.MarkReaderHassasiyeti = False : Module1.SkewKullanilsin = False : Module1.SkewVar = False
+        Module1.BarkodVar = True
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        BoxCloser.Dispose()
+    End Sub
+
+    ' A message box would hold the test: each is kept as its text and closed.
+    Private Sub BoxCloser_Tick(sender As Object, e As EventArgs) Handles BoxCloser.Tick
+        For Each o In Application.OpenForms.OfType(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToArray()
+            Boxes.Add(CStr(o.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(o)))
+            o.Close()
+        Next
+    End Sub
+
+    ' Sets density 9 at (row, column) pairs of a 48-column grid.
+    Private Shared Function Grid(ParamArray satirSutun() As Integer) As Byte()
+        Dim g(7440) As Byte
+        For i = 0 To satirSutun.Length - 1 Step 2
+            g(satirSutun(i + 1) - 1 + (satirSutun(i) - 1) * 48) = 9
+        Next
+        Return g
+    End Function
+
+    <Fact>
+    Public Sub FormatFileLoadsEachFormatAndItsFieldsInOrder()
+        Dim f = Path.Combine(Temp, "iki.fmt")
+        File.WriteAllLines(f, {"FMT;2;10", "AD;Y;;GA;1;1;10;2;4;4;15;1;1;ABC;3;0;1;;;;;0;", "bir satır değil", "FMT;0;8", "X;G;P;AG;2;3;4;5;6;7;8;1;2;K;9;1;2;B;-;S;7;1;Son"})
+        MyProject.Forms.Sek_Oku.FmtYukle(f)
+        Assert.Equal(2, Module1.ToplamFmtSayaci)
+        Assert.Equal({0S, 2S, 2S}, Module1.RowCounts)
+        Assert.Equal({0, 3, 1}, Module1.ParcaSayac)
+        Assert.Equal({0S, 10S, 8S}, Module1.TimMarkSayi)
+        Assert.Equal({False, False, True}, Module1.FMTdeDogrulamaVar)
+        Assert.Equal("AD", Module1.DAdi(1, 1))
+        Assert.Equal({"X", "G", "P", "AG", "2", "K", "1", "2", "B", "-", "S", "7", "1", "Son"},
+                     {Module1.DAdi(2, 1), Module1.Goster(2, 1), Module1.PSekil(2, 1), Module1.VerticalFills(2, 1), Module1.OnArka(2, 1), Module1.Konv(2, 1),
+                      Module1.DAnaliz(2, 1), Module1.Esik(2, 1), Module1.Param1(2, 1), Module1.Param2(2, 1), Module1.Sabit(2, 1), Module1.Artan(2, 1),
+                      Module1.DogrulanacakAlan(2, 1), Module1.Duracaz(2, 1)})
+        Assert.Equal({3, 4, 5, 6, 7, 8, 1, 2, 9}, {Module1.Dsat1(2, 1), Module1.Dsat2(2, 1), Module1.Dsut1(2, 1), Module1.Dsut2(2, 1), Module1.Density1(2, 1),
+                      Module1.Density2(2, 1), Module1.SatInterval(2, 1), Module1.SutInterval(2, 1), Module1.UZUN(2, 1)})
+        Assert.NotNull(Module1.Cozum)
+        Assert.Equal(f, Module1.omr_dosya)
+        Assert.Equal("iki.fmt", Module1.fmt_adi)
+        Assert.Equal("iki.fmt", MyProject.Forms.Sek_Oku.ComboBox1.Text)
+    End Sub
+
+    ' The sample's fields: a number read down the columns, answers read across the rows, a
+    ' back-side field (its letters run mirrored) and the first barcode.
+    <Fact>
+    Public Sub IsaretcozDecodesTheSampleFormatsFields()
+        MyProject.Forms.Sek_Oku.FmtYukle(Ornek)
+        ' Number: first digit blank, then 1 and 5. Answers: 1 has B and D (double), 2 is blank,
+        ' 3 is E with a faint mark on A, 4 is D.
+        Module1.MarkingsOn = Grid(2, 47, 6, 48, 1, 2, 1, 4, 3, 5, 4, 4)
+        Module1.MarkingsOn(0 + 2 * 48) = 3
+        Module1.MarkingsArka = Grid(1, 6)
+        Module1.Barkod10lu = {Nothing, "4901234567894", "12345"}
+        Module1.FmtSayaci = 1
+        Module1.isaretcoz()
+        Assert.Equal({" 15", "* ED      ", "C", "4901234567894"}, {Module1.Cozum(1, 1), Module1.Cozum(1, 2), Module1.Cozum(1, 3), Module1.Cozum(1, 4)})
+    End Sub
+
+    ' Three sheets: the first passes, the second has a double-marked number, which with Dursun set
+    ' stops the feed without asking, so neither it nor the third is handed on.
+    <Fact>
+    Public Sub ReadHandsOnPassingSheetsToTheDataFileAndTheDatabaseAndStopsOnAFault()
+        Dim f = MyProject.Forms.Sek_Oku
+        f.Show()
+        Dim hopper = Path.Combine(Temp, "hopper")
+        Directory.CreateDirectory(hopper)
+        File.WriteAllText(Path.Combine(hopper, "1.txt"), "F 9" & vbLf & "F 0" & New String("0"c, 46) & "9" & vbLf & "B 0000009" & vbLf & "C A 0003" & vbLf)
+        File.WriteAllText(Path.Combine(hopper, "2.txt"), "F 9" & New String("0"c, 44) & "9" & vbLf & "F " & New String("0"c, 45) & "9" & vbLf)
+        File.WriteAllText(Path.Combine(hopper, "3.txt"), "F 9" & vbLf)
+        Using b As New Bitmap(100, 80)
+            b.Save(Path.Combine(hopper, "1F.jpg"), Imaging.ImageFormat.Jpeg)
+        End Using
+        Environment.SetEnvironmentVariable("SKDV_HOPPER", hopper)
+        Environment.SetEnvironmentVariable("SR8000_DB_DIR", Temp)
+        File.WriteAllBytes(Path.Combine(Temp, "READ.db"), {})
+        Module1.OracleBaglantisi = New Oracle.DataAccess.Client.OracleConnection("Data Source=(DESCRIPTION=(CONNECT_DATA=(SERVICE_NAME=READ)))")
+        Module1.OracleBaglantisi.Open()
+        Call New Oracle.DataAccess.Client.OracleCommand("CREATE TABLE T (NO VARCHAR2(3), CEVAP VARCHAR2(10), KITAPCIK VARCHAR2(1), BARKOD VARCHAR2(13), resim1 blob)", Module1.OracleBaglantisi).ExecuteNonQuery()
+        Module1.InsertKomutu = "INSERT INTO T(NO, CEVAP, KITAPCIK, BARKOD, resim1) VALUES (:SQLALAN1, :SQLALAN2, :SQLALAN3, :SQLALAN4, :SQLALAN5)"
+        Module1.OracleKullan = True : Module1.SQLKullan = False
+        File.WriteAllText(Path.Combine(Temp, "kes.txt"), "10=20=30=0=0" & vbLf)
+        ReDim Module1.Parcalanacak(50, 1, 4)
+        Module1.CropAc(Path.Combine(Temp, "kes.txt"))
+        f.FmtYukle(Ornek)
+        Module1.AnaFolderAdi = Temp : Module1.ver_yol = Temp : Module1.Uzanti = "txt" : f.TextBox1.Text = "veri"
+        Module1.AyracKullanilsin = False : Module1.Dursun = 1 : Module1.CiftCikisTepsisiVar = False
+
+        f.Button2.PerformClick()
+
+        Module1.OracleKullan = False
+        Assert.Empty(Boxes)
+        Assert.Equal(0, Module1.hSkDevice)
+        Assert.Equal({"  1A         B0003         "}, File.ReadAllLines(Path.Combine(Temp, "veri.txt")))
+        Using r = New Oracle.DataAccess.Client.OracleCommand("SELECT NO, CEVAP, BARKOD, resim1 FROM T", Module1.OracleBaglantisi).ExecuteReader()
+            Assert.True(r.Read())
+            Assert.Equal({"  1", "A         ", "0003"}, {CStr(r(0)), CStr(r(1)), CStr(r(2))})
+            Using part As New Bitmap(New MemoryStream(CType(r(3), Byte())))
+                Assert.Equal(New Drawing.Size(30, 60), part.Size)
+            End Using
+            Assert.False(r.Read())
+        End Using
+        Module1.OracleBaglantisi.Close()
+    End Sub
+End Class
