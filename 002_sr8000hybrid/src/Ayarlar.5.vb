@@ -129,7 +129,7 @@ Partial Friend Class Ayarlar
             Exit Sub
         End If
         Dim StrConn As String
-        StrConn = "server=" & ComboBox4.Text & ";uid=" & SQLUserName & ";pwd=" & SQLPassword & _
+        StrConn = "server=" & SQLServerAdi & ";uid=" & SQLUserName & ";pwd=" & SQLPassword & _
         ";database=" & ComboBox5.Text
         ' The connection is always rebuilt, because the database name is part of the connection
         ' string. An open one is closed first.
