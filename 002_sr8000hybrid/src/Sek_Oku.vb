@@ -5,10 +5,6 @@ Public Class Sek_Oku
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents MenuStrip1 As MenuStrip
-    Friend WithEvents MenuBaglan As ToolStripMenuItem
-    Friend WithEvents MenuResimler As ToolStripMenuItem
-    Friend WithEvents MenuSifreAl As ToolStripMenuItem
-    Friend WithEvents MenuTarayici As ToolStripMenuItem
     Friend WithEvents Button2 As Button
     Friend WithEvents Button4 As Button
     Friend WithEvents Button7 As Button
@@ -45,7 +41,8 @@ Public Class Sek_Oku
         InitializeComponent()
     End Sub
 
-    Private Function Yeni(Of T As {Control, New})(ByVal ebeveyn As Control, ByVal metin As String, ByVal x As Integer, ByVal y As Integer, ByVal w As Integer, ByVal h As Integer) As T
+    ' Creates a control with its text and bounds inside ebeveyn: the layouts of this window and Ayarlar.
+    Friend Shared Function Yeni(Of T As {Control, New})(ByVal ebeveyn As Control, ByVal metin As String, ByVal x As Integer, ByVal y As Integer, ByVal w As Integer, ByVal h As Integer) As T
         Dim c As New T
         c.Text = metin
         c.SetBounds(x, y, w, h)
@@ -57,11 +54,11 @@ Public Class Sek_Oku
         ClientSize = New System.Drawing.Size(900, 600)
         Text = "Okuma Programı Sürüm 3.06"
         MenuStrip1 = New MenuStrip
-        MenuBaglan = New ToolStripMenuItem("Veritabanı Bağlantısı")
-        MenuResimler = New ToolStripMenuItem("Resimleri Boyutlandır")
-        MenuSifreAl = New ToolStripMenuItem("Şifre Al")
-        MenuTarayici = New ToolStripMenuItem("Tarayıcı Örneği")
-        MenuStrip1.Items.AddRange(New ToolStripItem() {MenuBaglan, MenuResimler, MenuSifreAl, MenuTarayici})
+        ' The menu opens the windows nothing else opens.
+        MenuStrip1.Items.Add("Veritabanı Bağlantısı", Nothing, Sub() frmBaglan.Show())
+        MenuStrip1.Items.Add("Resimleri Boyutlandır", Nothing, Sub() frmResimler.Show())
+        MenuStrip1.Items.Add("Şifre Al", Nothing, Sub() SifreAl.Show())
+        MenuStrip1.Items.Add("Tarayıcı Örneği", Nothing, Sub() Form1.Show())
         Panel1 = Yeni(Of Panel)(Me, "", 0, 30, 260, 570)
         Panel2 = Yeni(Of Panel)(Me, "", 260, 30, 640, 570)
         Label9 = Yeni(Of Label)(Panel1, "Cihaz Modeli:", 8, 8, 240, 20)
@@ -336,22 +333,6 @@ Public Class Sek_Oku
 
     Private Sub Button7_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button7.Click
         Application.Exit()
-    End Sub
-
-    Private Sub MenuBaglan_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuBaglan.Click
-        frmBaglan.Show()
-    End Sub
-
-    Private Sub MenuResimler_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuResimler.Click
-        frmResimler.Show()
-    End Sub
-
-    Private Sub MenuSifreAl_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuSifreAl.Click
-        SifreAl.Show()
-    End Sub
-
-    Private Sub MenuTarayici_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuTarayici.Click
-        Form1.Show()
     End Sub
 End Class
 
