@@ -121,6 +121,9 @@ Public Class Sek_Oku
             Demomu = 1
             Text = Text & " - DEMO"
         End If
+        ' Formats and data files are in the program folder until the settings name other folders.
+        fmt_yol = AnaFolderAdi
+        ver_yol = AnaFolderAdi
         AyarYukle("markreader.ini")
     End Sub
 

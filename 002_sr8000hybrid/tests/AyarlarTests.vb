@@ -1,5 +1,3 @@
-Imports System.Drawing
-Imports System.Linq
 Imports sr8000hybrid.My
 
 ' The settings window's jobs (issue 3), each through the window as a user opens it.
@@ -9,9 +7,7 @@ Public Class AyarlarTests
 
     ' A fresh program folder and fresh module state, as at program start.
     Private Shared Sub Hazirla()
-        If Directory.Exists(Klasor) Then Directory.Delete(Klasor, True)
-        Directory.CreateDirectory(Klasor)
-        Module1.AnaFolderAdi = Klasor
+        Module1.AnaFolderAdi = BosKlasor("ayarlartest")
         ReDim Module1.ParcalamaSorulari(30), Module1.Parcalanacak(50, 1, 4), Module1.Optikler(10, 10), Module1.FMTdeDogrulamaVar(1)
         ReDim Module1.ArkaKirmizi(3), Module1.ArkaYesil(3), Module1.ArkaMavi(3), Module1.OnRenkID(3), Module1.OnRenk(3), Module1.OnKirmizi(3), Module1.OnYesil(3), Module1.OnMavi(3)
         Module1.Lisan = 0 : Module1.SQLKullan = False : Module1.OracleKullan = False
@@ -206,26 +202,16 @@ Public Class AyarlarTests
         Dim f = Ac()
         Module1.SQLKullan = True
         Module1.FMTdeDogrulamaVar(1) = True
-        Dim mesaj As String = Nothing
-        Dim t As New Windows.Forms.Timer With {.Interval = 100}
-        AddHandler t.Tick,
-            Sub()
-                Dim m = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Modal)
-                If m Is Nothing Then Return
-                mesaj = CStr(m.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(m))
-                m.Close()
-            End Sub
-        t.Start()
+        Dim goruldu = Yanitla()
         f.Command4.PerformClick()
-        t.Stop()
-        Assert.Equal("Doğrulama Tablosu / Alanı seçilmedi", mesaj)
+        Assert.Equal(":Doğrulama Tablosu / Alanı seçilmedi", goruldu.Single())
         Assert.False(f.Visible)
 
         f.Show()
-        mesaj = Nothing
+        goruldu = Yanitla()
         f.ComboBox7.Text = "Tablo1" : f.ComboBox8.Text = "Alan1"
         f.Command4.PerformClick()
-        Assert.Null(mesaj)
+        Assert.Empty(goruldu)
         Assert.Equal("Tablo1", Module1.DogrulamaTablosu)
         Assert.False(f.Visible)
         Module1.SQLKullan = False

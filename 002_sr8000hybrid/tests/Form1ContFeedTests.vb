@@ -4,8 +4,7 @@ Imports sr8000hybrid.My
 Public Class Form1ContFeedTests
     Implements IDisposable
     Private ReadOnly f As New Form1
-    Private ReadOnly Boxes As New List(Of String)
-    Private WithEvents BoxCloser As New Timer With {.Interval = 50, .Enabled = True}
+    Private ReadOnly Boxes As List(Of String) = Yanitla()
     Private Shared ReadOnly Folder As String = MyProject.Application.Info.DirectoryPath
 
     Public Sub New()
@@ -13,30 +12,8 @@ Public Class Form1ContFeedTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        BoxCloser.Dispose()
         f.Dispose()
     End Sub
-
-    ' The window shows message boxes from its own thread and from the run's worker: each is kept
-    ' as "title:text" and closed.
-    Private Sub BoxCloser_Tick(sender As Object, e As EventArgs) Handles BoxCloser.Tick
-        For Each o In Application.OpenForms.OfType(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToArray()
-            Boxes.Add(o.Text & ":" & CStr(o.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(o)))
-            o.Invoke(Sub() o.Close())
-        Next
-    End Sub
-
-    ' Puts the sheets into a fresh hopper folder and points the scanner stand-in at it.
-    Private Shared Function Hopper(ParamArray sheets() As String) As String
-        Dim d = Path.Combine(Path.GetTempPath(), "sr8000hopper")
-        If Directory.Exists(d) Then Directory.Delete(d, True)
-        Directory.CreateDirectory(d)
-        For i = 0 To sheets.Length - 1
-            File.WriteAllText(Path.Combine(d, (i + 1).ToString("000") & ".txt"), sheets(i))
-        Next
-        Environment.SetEnvironmentVariable("SKDV_HOPPER", d)
-        Return d
-    End Function
 
     Private Sub WaitForTheRun()
         Dim t0 = Now

@@ -1,7 +1,4 @@
-Imports System.Data
-Imports System.Linq
 Imports Oracle.DataAccess.Client
-Imports sr8000hybrid.My
 
 ' The settings window's jobs through the database client replacement (issue 5), on SQLite files
 ' in a temporary folder named by SR8000_DB_DIR; the service is OKUMA.
@@ -37,36 +34,9 @@ Public Class OracleJobsTests
         Return sonuc
     End Function
 
-    ' Answers the next modal dialogs in turn: a button's text, after "Button=text" first types the
-    ' text into the input box or file name box. Each dialog's message goes into the list returned.
-    Private Shared Function Yanitla(ParamArray yanitlar As String()) As List(Of String)
-        Dim goruldu As New List(Of String), sira As New Queue(Of String)(yanitlar), bitti As New HashSet(Of Form)
-        Dim t As New Windows.Forms.Timer With {.Interval = 50}
-        AddHandler t.Tick,
-            Sub()
-                Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso Not bitti.Contains(x))
-                If f Is Nothing OrElse sira.Count = 0 Then Return
-                bitti.Add(f)
-                Dim m = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                goruldu.Add(If(m IsNot Nothing, CStr(m.GetValue(f)), f.Text))
-                Dim y = sira.Dequeue().Split({"="c}, 2)
-                If y.Length = 2 Then
-                    f.Controls.Cast(Of Control)().First(Function(c) TypeOf c Is TextBox OrElse TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown).Text = y(1)
-                End If
-                f.Controls.OfType(Of Button)().First(Function(b) b.Text = y(0)).PerformClick()
-                If sira.Count = 0 Then t.Stop()
-            End Sub
-        t.Start()
-        Return goruldu
-    End Function
-
     ' Opens the settings window of the running program on its Oracle tab and connects.
     Private Shared Function Baglan(Optional servis As String = "OKUMA") As Ayarlar
-        MyProject.Forms.Sek_Oku.Show()
-        Dim f = MyProject.Forms.Ayarlar
-        f.Show()
-        f.TabControl1.SelectedIndex = 4
-        Application.DoEvents()
+        Dim f = AyarlarAc(4)
         f.ComboBox13.Text = "localhost"
         f.TextBox60.Text = "1521"
         f.TextBox61.Text = servis
@@ -117,7 +87,7 @@ Public Class OracleJobsTests
 
         Dim goruldu = Yanitla("Open=" & fmt, "OK=Sonuç", "Yes")
         f.Button15.PerformClick()
-        Assert.EndsWith("Bu tablo silinip tekrar yaratılsın mı?", goruldu(2))
+        Assert.EndsWith("Bu tablo silinip tekrar yaratılsın mı?", goruldu.Single())
         Assert.Equal(0, Ora("Select * from Sonuc"))
     End Sub
 
@@ -189,6 +159,6 @@ Public Class OracleJobsTests
         Dim goruldu = Yanitla("No", "Yes")
         Assert.Equal(1, Dogrula("B9999", False))
         Assert.False(Module1.no_problem)
-        Assert.Equal("Hatalı kodlanan alan var (Kod)! Kaydedilsin mi?", goruldu(0))
+        Assert.Equal("sr8000hybrid:Hatalı kodlanan alan var (Kod)! Kaydedilsin mi?", goruldu(0))
     End Sub
 End Class

@@ -2,30 +2,14 @@ Imports sr8000hybrid.My
 
 <Collection("Program")>
 Public Class ReadTests
-    Implements IDisposable
-    Private ReadOnly Boxes As New List(Of String)
-    Private WithEvents BoxCloser As New Timer With {.Interval = 50, .Enabled = True}
+    Private ReadOnly Boxes As List(Of String) = Yanitla()
     Private Shared ReadOnly Ornek As String = Path.Combine(MyProject.Application.Info.DirectoryPath, "ornek.fmt")
-    Private Shared ReadOnly Temp As String = Path.Combine(Path.GetTempPath(), "sr8000read")
+    Private ReadOnly Temp As String = BosKlasor("sr8000read")
 
     Public Sub New()
-        If Directory.Exists(Temp) Then Directory.Delete(Temp, True)
-        Directory.CreateDirectory(Temp)
         Module1.Bosluk = " " : Module1.Hatali = "*"
         Module1.MarkReaderHassasiyeti = False : Module1.SkewKullanilsin = False : Module1.SkewVar = False
         Module1.BarkodVar = True
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        BoxCloser.Dispose()
-    End Sub
-
-    ' A message box would hold the test: each is kept as its text and closed.
-    Private Sub BoxCloser_Tick(sender As Object, e As EventArgs) Handles BoxCloser.Tick
-        For Each o In Application.OpenForms.OfType(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToArray()
-            Boxes.Add(CStr(o.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(o)))
-            o.Close()
-        Next
     End Sub
 
     ' Sets density 9 at (row, column) pairs of a 48-column grid.
@@ -82,15 +66,11 @@ Public Class ReadTests
     Public Sub ReadHandsOnPassingSheetsToTheDataFileAndTheDatabaseAndStopsOnAFault()
         Dim f = MyProject.Forms.Sek_Oku
         f.Show()
-        Dim hopper = Path.Combine(Temp, "hopper")
-        Directory.CreateDirectory(hopper)
-        File.WriteAllText(Path.Combine(hopper, "1.txt"), "F 9" & vbLf & "F 0" & New String("0"c, 46) & "9" & vbLf & "B 0000009" & vbLf & "C A 0003" & vbLf)
-        File.WriteAllText(Path.Combine(hopper, "2.txt"), "F 9" & New String("0"c, 44) & "9" & vbLf & "F " & New String("0"c, 45) & "9" & vbLf)
-        File.WriteAllText(Path.Combine(hopper, "3.txt"), "F 9" & vbLf)
+        Dim d = Hopper("F 9" & vbLf & "F 0" & New String("0"c, 46) & "9" & vbLf & "B 0000009" & vbLf & "C A 0003" & vbLf,
+                       "F 9" & New String("0"c, 44) & "9" & vbLf & "F " & New String("0"c, 45) & "9" & vbLf, "F 9" & vbLf)
         Using b As New Bitmap(100, 80)
-            b.Save(Path.Combine(hopper, "1F.jpg"), Imaging.ImageFormat.Jpeg)
+            b.Save(Path.Combine(d, "001F.jpg"), Imaging.ImageFormat.Jpeg)
         End Using
-        Environment.SetEnvironmentVariable("SKDV_HOPPER", hopper)
         Environment.SetEnvironmentVariable("SR8000_DB_DIR", Temp)
         File.WriteAllBytes(Path.Combine(Temp, "READ.db"), {})
         Module1.OracleBaglantisi = New Oracle.DataAccess.Client.OracleConnection("Data Source=(DESCRIPTION=(CONNECT_DATA=(SERVICE_NAME=READ)))")

@@ -1,51 +1,10 @@
-Imports System.Drawing
 Imports System.Drawing.Imaging
-Imports System.Linq
-Imports System.Text.RegularExpressions
 
 ' The licence dialog and the image resize window (issue 8), each through its buttons. The modal
 ' boxes they open are answered from a timer, as a user would answer them.
 <Collection("Program")>
 Public Class SifreAlResimlerTests
-    Implements IDisposable
-    Private ReadOnly Boxes As New List(Of String)
-    Private Tarih As String
-    Private Secilen As String
-    Private SifreAdim As Action(Of SifreAl)
-    Private WithEvents Yanitlayan As New Timer With {.Interval = 100, .Enabled = True}
-    Private Shared ReadOnly Temp As String = Path.Combine(Path.GetTempPath(), "sr8000sifre")
-
-    Public Sub New()
-        If Directory.Exists(Temp) Then Directory.Delete(Temp, True)
-        Directory.CreateDirectory(Temp)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Yanitlayan.Dispose()
-    End Sub
-
-    ' Message boxes are kept as their text and closed; the date box gets Tarih (Nothing cancels);
-    ' the file dialog gets Secilen typed as the file name (Nothing cancels); an open licence dialog
-    ' gets SifreAdim once.
-    Private Sub Yanitlayan_Tick(sender As Object, e As EventArgs) Handles Yanitlayan.Tick
-        For Each o In Application.OpenForms.OfType(Of Form)().Where(Function(x) x.Visible).ToArray()
-            Dim dugme = Function(t As String) o.Controls.OfType(Of Button)().First(Function(b) b.Text = t)
-            If o.GetType().Name = "MessageBoxForm" Then
-                Boxes.Add(CStr(o.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(o)))
-                o.Close()
-            ElseIf o.Controls.OfType(Of Label)().Any(Function(l) l.Text = "Tarih giriniz") Then
-                o.Controls.OfType(Of TextBox)().First().Text = Tarih
-                dugme(If(Tarih Is Nothing, "Cancel", "OK")).PerformClick()
-            ElseIf o.GetType().Name = "DialogForm" Then
-                o.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = Secilen
-                dugme(If(Secilen Is Nothing, "Cancel", "Open")).PerformClick()
-            ElseIf TypeOf o Is SifreAl AndAlso SifreAdim IsNot Nothing Then
-                Dim adim = SifreAdim
-                SifreAdim = Nothing
-                adim(o)
-            End If
-        Next
-    End Sub
+    Private ReadOnly Temp As String = BosKlasor("sr8000sifre")
 
     <Fact>
     Public Sub WithoutALicenceFileTheRequestCodeAppearsAndTheLicenceStaysInvalid()
@@ -57,10 +16,10 @@ Public Class SifreAlResimlerTests
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("tr-TR")
         Try
             f.Show()
-            Tarih = Nothing
+            Yanitla("Cancel")
             f.Command2.PerformClick()
             Assert.Equal("", f.Label1.Text)
-            Tarih = "15.03.2024"
+            Yanitla("OK=15.03.2024")
             f.Command2.PerformClick()
             Assert.Matches("^1503-2024-[0-9A-F]{4}-[0-9A-F]{4}" & vbCrLf & "Lütfen Karşı Şifreyi giriniz$", f.Label1.Text)
             Assert.NotEqual(-1, Module1.CheckIt("", " "))
@@ -95,14 +54,15 @@ Public Class SifreAlResimlerTests
         End Using
     End Sub
 
-    ' Picks one JPG of the folder in the resize window, with the given resolution and quality.
-    Private Function Boyutlandir(f As frmResimler, dpi As RadioButton, kalite As String, klasor As String) As String
+    ' Picks one JPG of the folder in the resize window, with the given resolution and quality;
+    ' gives the message boxes seen.
+    Private Shared Function Boyutlandir(f As frmResimler, dpi As RadioButton, kalite As String, klasor As String) As List(Of String)
         f.Show()
         dpi.Checked = True
         f.TextBox13.Text = kalite
-        Secilen = Directory.GetFiles(klasor, "*.jpg").First()
+        Dim goruldu = Yanitla("Open=" & Directory.GetFiles(klasor, "*.jpg").First())
         f.Button1.PerformClick()
-        Return f.Label1.Text
+        Return goruldu
     End Function
 
     <Fact>
@@ -111,7 +71,8 @@ Public Class SifreAlResimlerTests
         Jpeg(Path.Combine(Temp, "b2.jpg"), 640, 480)
         File.WriteAllBytes(Path.Combine(Temp, "c3.png"), {1, 2, 3})
         Dim f As New frmResimler
-        Assert.Equal("2", Boyutlandir(f, f.RadioButton37, "50", Temp))
+        Dim goruldu = Boyutlandir(f, f.RadioButton37, "50", Temp)
+        Assert.Equal("2", f.Label1.Text)
         For Each ad In {"a1.jpg", "b2.jpg"}
             Using b = Image.FromFile(Path.Combine(Temp, ad))
                 Assert.Equal(New Drawing.Size(1245, 1755), b.Size)
@@ -119,7 +80,7 @@ Public Class SifreAlResimlerTests
             End Using
         Next
         Assert.Equal({1, 2, 3}, File.ReadAllBytes(Path.Combine(Temp, "c3.png")))
-        Assert.Equal({"işlem tamam"}, Boxes)
+        Assert.Equal({"sr8000hybrid:işlem tamam"}, goruldu)
         f.Dispose()
     End Sub
 
@@ -143,9 +104,9 @@ Public Class SifreAlResimlerTests
     Public Sub ACancelledPickSaysNoFileWasChosen()
         Dim f As New frmResimler
         f.Show()
-        Secilen = Nothing
+        Dim goruldu = Yanitla("Cancel")
         f.Button1.PerformClick()
-        Assert.Equal({"Dosya seçilmedi."}, Boxes)
+        Assert.Equal({":Dosya seçilmedi."}, goruldu)
         Assert.Equal("", f.Label1.Text)
         f.Dispose()
     End Sub

@@ -1,6 +1,4 @@
-Imports System.Data
 Imports System.Data.SqlClient
-Imports System.Linq
 Imports System.Threading
 Imports sr8000hybrid.My
 
@@ -44,29 +42,6 @@ Public Class SqlJobsTests
         End Using
     End Sub
 
-    ' Answers the next modal dialogs in turn: a button's text, after "Button=text" first types the
-    ' text into the input box or file name box. Each dialog's message goes into the list returned.
-    Private Shared Function Yanitla(ParamArray yanitlar As String()) As List(Of String)
-        Dim goruldu As New List(Of String), sira As New Queue(Of String)(yanitlar), bitti As New HashSet(Of Form)
-        Dim t As New Windows.Forms.Timer With {.Interval = 50}
-        AddHandler t.Tick,
-            Sub()
-                Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso Not bitti.Contains(x))
-                If f Is Nothing OrElse sira.Count = 0 Then Return
-                bitti.Add(f)
-                Dim m = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                goruldu.Add(If(m IsNot Nothing, CStr(m.GetValue(f)), f.Text))
-                Dim y = sira.Dequeue().Split({"="c}, 2)
-                If y.Length = 2 Then
-                    f.Controls.Cast(Of Control)().First(Function(c) TypeOf c Is TextBox OrElse TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown).Text = y(1)
-                End If
-                f.Controls.OfType(Of Button)().First(Function(b) b.Text = y(0)).PerformClick()
-                If sira.Count = 0 Then t.Stop()
-            End Sub
-        t.Start()
-        Return goruldu
-    End Function
-
     ' A format with two data fields, the first marked for validation, and one picture part.
     Private Shared ReadOnly Format As String = FormatYaz()
 
@@ -76,17 +51,8 @@ Public Class SqlJobsTests
         Return d
     End Function
 
-    Private Shared Function Ayarlar() As Ayarlar
-        MyProject.Forms.Sek_Oku.Show()
-        Dim f = MyProject.Forms.Ayarlar
-        f.Show()
-        f.TabControl1.SelectedIndex = 3
-        Application.DoEvents()
-        Return f
-    End Function
-
     Private Shared Function Baglan(Optional sunucuAdi As String = Nothing) As Ayarlar
-        Dim f = Ayarlar()
+        Dim f = AyarlarAc(3)
         f.ComboBox4.Text = If(sunucuAdi, Sunucu)
         f.TextBox56.Text = "sa"
         f.TextBox57.Text = "gizli"
@@ -119,7 +85,7 @@ Public Class SqlJobsTests
     Public Sub Button12WithAWrongServerSaysBaglantiKurulamadi()
         Dim goruldu = Yanitla("OK")
         Baglan("yok.invalid")
-        Assert.StartsWith("Bağlantı kurulamadı", goruldu.Single())
+        Assert.StartsWith(":Bağlantı kurulamadı", goruldu.Single())
     End Sub
 
     <Fact>
@@ -154,7 +120,7 @@ Public Class SqlJobsTests
         f.CheckBox17.Checked = False
         Dim goruldu = Yanitla("Open=" & Format, "OK=Sonuç", "Yes")
         f.Button10.PerformClick()
-        Assert.EndsWith("Bu tablo silinip tekrar yaratılsın mı?", goruldu(2))
+        Assert.EndsWith("Bu tablo silinip tekrar yaratılsın mı?", goruldu.Single())
         Assert.Equal({"Ogrenci_No", "Ad", "resim1", "OkumaZamani"}, Sutunlar("Sonuc"))
     End Sub
 
@@ -191,7 +157,7 @@ Public Class SqlJobsTests
     <Fact>
     Public Sub FrmBaglanConnectsSwitchesDatabaseAndTakesTheTable()
         Sql("Okuma", "CREATE TABLE Sonuclar(x CHAR(1))")
-        Dim a = Ayarlar()
+        Dim a = AyarlarAc(3)
         a.ComboBox4.Text = Sunucu
         a.TextBox56.Text = "sa"
         a.TextBox57.Text = "gizli"
@@ -257,6 +223,6 @@ Public Class SqlJobsTests
         Dim goruldu = Yanitla("No", "Yes")
         Assert.Equal(1, Dogrula("B99  ", False))
         Assert.False(Module1.no_problem)
-        Assert.Equal("Hatalı kodlanan alan var (Öğrenci No)! Kaydedilsin mi?", goruldu(0))
+        Assert.Equal("sr8000hybrid:Hatalı kodlanan alan var (Öğrenci No)! Kaydedilsin mi?", goruldu(0))
     End Sub
 End Class
