@@ -34,7 +34,7 @@ Public Class OracleJobsTests
         Return sonuc
     End Function
 
-    ' Opens the settings window of the running program on its Oracle tab and connects.
+    ' Opens the settings window of the running program on the client replacement's tab and connects.
     Private Shared Function Baglan(Optional servis As String = "OKUMA") As Ayarlar
         Dim f = AyarlarAc(4)
         f.ComboBox13.Text = "localhost"
