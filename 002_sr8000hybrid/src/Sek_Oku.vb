@@ -247,7 +247,6 @@ Public Class Sek_Oku
         Dim Resim As String = AnaFolderAdi & "\okunan.jpg"
         IO.File.Delete(Resim)
         SkDv_SaveContJpegImage(hSkDevice, 0, Resim)
-        SkDv_GetContDataSheetResult(hSkDevice, New SK_SHEET_RESULT With {.iTmCount = New Integer(1) {}})
         Dim Gecti As Boolean = True
         For F = 1 To ToplamFmtSayaci
             FmtSayaci = F
