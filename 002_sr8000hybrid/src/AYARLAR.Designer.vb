@@ -386,9 +386,20 @@ Partial Class Ayarlar
         ' 5 Özelleştirme
         _Label1_0 = Sek_Oku.Yeni(Of Label)(TabPage6, "", 10, 10, 250, 20)
         Picture1 = Sek_Oku.Yeni(Of PictureBox)(TabPage6, "", 10, 34, 256, 160)
-        ' A blank white placeholder: the colour picking reads its pixels.
-        Picture1.Image = New Bitmap(256, 160)
-        Graphics.FromImage(Picture1.Image).Clear(Color.White)
+        ' A colour chart, whose pixels the colour picking reads: hues across, light to dark down.
+        Dim tablo As New Bitmap(256, 160)
+        For x = 0 To 255
+            Dim h As Double = x * 6 / 256
+            ' The pure hue: red, green and blue each rise, hold and fall across the chart.
+            Dim ton = {Math.Abs(h - 3) - 1, 2 - Math.Abs(h - 2), 2 - Math.Abs(h - 4)}.Select(Function(k) Math.Max(0, Math.Min(1, k))).ToArray()
+            For y = 0 To 159
+                ' The top half runs from white to the hue, the bottom half from the hue to black.
+                Dim l As Double = 1 - y / 159
+                Dim p = ton.Select(Function(c) CInt(255 * If(l < 0.5, c * 2 * l, 1 - (1 - c) * (2 - 2 * l)))).ToArray()
+                tablo.SetPixel(x, y, Color.FromArgb(p(0), p(1), p(2)))
+            Next
+        Next
+        Picture1.Image = tablo
         Picture1.BorderStyle = BorderStyle.FixedSingle
         Picture2 = Sek_Oku.Yeni(Of PictureBox)(TabPage6, "", 280, 34, 200, 160)
         Label73 = Sek_Oku.Yeni(Of Label)(TabPage6, "", 280, 200, 200, 20)

@@ -41,7 +41,7 @@ Partial Friend Class Ayarlar
         IngilizceyeCevir = gelen
     End Function
 
-    Private Sub Button13_Click(sender As Object, e As System.EventArgs) Handles Button13.Click
+    Friend Sub Button13_Click(sender As Object, e As System.EventArgs) Handles Button13.Click
         Try
             If SQLBaglantisiY.State = System.Data.ConnectionState.Open Then
                 SQLBaglantisiY.Close()
@@ -50,6 +50,17 @@ Partial Friend Class Ayarlar
             End If
         Catch ex As Exception
             SQLKullan = False
+        End Try
+    End Sub
+
+    Private Sub Button8_Click(sender As Object, e As System.EventArgs) Handles Button8.Click
+        Try
+            If OracleBaglantisi.State = System.Data.ConnectionState.Open Then
+                OracleBaglantisi.Close()
+                OracleKullan = False
+            End If
+        Catch ex As Exception
+            OracleKullan = False
         End Try
     End Sub
 

@@ -102,6 +102,11 @@ Public Class Sek_Oku
         AnaFolderAdi = Application.StartupPath
         ReDim ParcalamaSorulari(30)
         ReDim ArkaKirmizi(3), ArkaYesil(3), ArkaMavi(3), OnRenkID(3), OnRenk(3), OnKirmizi(3), OnYesil(3), OnMavi(3)
+        ' The three colour slots start with the look the window opens with: its own background and
+        ' black text (code 1), so that a first save keeps that look.
+        For i = 1 To 3
+            ArkaKirmizi(i) = BackColor.R : ArkaYesil(i) = BackColor.G : ArkaMavi(i) = BackColor.B : OnRenkID(i) = 1
+        Next
         ReDim Parcalanacak(50, 1, 4)
         ReDim Optikler(10, 10)
         ReDim ToplamBarkodSayisi(50)
@@ -315,10 +320,11 @@ Public Class Sek_Oku
 
     ''' <summary>
     ''' Image part k as JPEG bytes, cut from the sheet image by crop region k: left=top=width=height
-    ''' in pixels, a width or height of 0 reaching the image's edge. DBNull without an image or region.
+    ''' in pixels, a width or height of 0 reaching the image's edge, so a region the template did not
+    ''' give (zeros) is the whole image. DBNull without an image.
     ''' </summary>
     Private Function Parca(ByVal Jpeg() As Byte, ByVal k As Integer) As Object
-        If Jpeg Is Nothing Or k >= CropSayaci Then Return DBNull.Value
+        If Jpeg Is Nothing Then Return DBNull.Value
         Using Sayfa As New Bitmap(New IO.MemoryStream(Jpeg)), Kesit As New IO.MemoryStream
             Dim x As Integer = Parcalanacak(k, 1, 0), y As Integer = Parcalanacak(k, 1, 1)
             Dim w As Integer = Parcalanacak(k, 1, 2), h As Integer = Parcalanacak(k, 1, 3)

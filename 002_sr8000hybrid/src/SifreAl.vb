@@ -106,7 +106,7 @@ Public Class SifreAl
                 Exit Sub
             End If
             TarihiAl = TarihYaz
-            TarihYaz = CDate(TarihYaz)
+            TarihYaz = Format(CDate(TarihYaz), "dd.MM.yyyy")
             tarihara1 = Trim(Year(TarihYaz) + 1) + Trim(Month(TarihYaz)) + Trim(Microsoft.VisualBasic.Day(TarihYaz))
 
             yazilar = ""

@@ -137,6 +137,10 @@ Public Class frmBaglan
         Ayarlar.insertkomutlari()
     End Sub
 
+    Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click
+        Ayarlar.Button13_Click(sender, e)
+    End Sub
+
     Private Sub Command4_Click(sender As Object, e As EventArgs) Handles Command4.Click
         Me.Close()
     End Sub

@@ -36,9 +36,8 @@ Public Class frmResimler
             dirC = New IO.DirectoryInfo(Path.GetDirectoryName(folder_path & "\"))
 
             Dim fileC() As System.IO.FileInfo
-            ' Only the top folder is searched, and the "*.jpg" pattern also matches longer
-            ' extensions such as ".jpgx".
-            fileC = dirC.GetFiles("*.jpg")
+            ' Only the top folder is searched, for files whose extension is .jpg in any case.
+            fileC = dirC.GetFiles().Where(Function(fi) fi.Extension.ToLowerInvariant() = ".jpg").ToArray()
 
 
             For Each fiC In fileC

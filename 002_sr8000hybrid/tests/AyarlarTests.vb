@@ -166,23 +166,27 @@ Public Class AyarlarTests
         Hazirla()
         Dim f = Ac()
         f.TabControl1.SelectedIndex = 5
-        CType(f.Picture1.Image, Bitmap).SetPixel(5, 5, Color.FromArgb(10, 20, 30))
         f.Command2.PerformClick()
-        Fare(f.Picture1, "OnMouseMove", 5, 5)
-        Assert.Equal(Color.FromArgb(10, 20, 30).ToArgb(), f.Picture2.BackColor.ToArgb())
-        Fare(f.Picture1, "OnMouseUp", 5, 5)
-        Assert.Equal("10", f.TextBox64.Text)
+        ' The chart's colour under the pointer.
+        Dim renk = CType(f.Picture1.Image, Bitmap).GetPixel(40, 60)
+        Assert.NotEqual(Color.White.ToArgb(), renk.ToArgb())
+        Fare(f.Picture1, "OnMouseMove", 40, 60)
+        Assert.Equal(renk.ToArgb(), f.Picture2.BackColor.ToArgb())
+        Fare(f.Picture1, "OnMouseUp", 40, 60)
+        Assert.Equal(renk.R.ToString(), f.TextBox64.Text)
+        Dim ana = MyProject.Forms.Sek_Oku
+        Assert.Equal(renk.ToArgb(), ana.BackColor.ToArgb())
         f.TextBox65.Text = "200"
         f.RadioButton56.Checked = True
-        Dim ana = MyProject.Forms.Sek_Oku
-        Assert.Equal(Color.FromArgb(10, 200, 30).ToArgb(), ana.BackColor.ToArgb())
+        Dim secilen = Color.FromArgb(renk.R, 200, renk.B).ToArgb()
+        Assert.Equal(secilen, ana.BackColor.ToArgb())
         Assert.Equal(Color.Red.ToArgb(), ana.ForeColor.ToArgb())
         f.Button1.PerformClick()
 
         ReDim Module1.ArkaKirmizi(3), Module1.ArkaYesil(3), Module1.ArkaMavi(3), Module1.OnRenkID(3), Module1.OnKirmizi(3), Module1.OnYesil(3), Module1.OnMavi(3)
         ana.BackColor = Color.Empty : ana.ForeColor = Color.Empty
         f = Ac()
-        Assert.Equal(Color.FromArgb(10, 200, 30).ToArgb(), ana.BackColor.ToArgb())
+        Assert.Equal(secilen, ana.BackColor.ToArgb())
         Assert.Equal(Color.Red.ToArgb(), ana.ForeColor.ToArgb())
         Assert.Equal(4, Module1.OnRenkID(1))
     End Sub

@@ -111,6 +111,33 @@ Public Class OracleJobsTests
         Assert.IsAssignableFrom(Of Image)(g(2, 0).Value)
     End Sub
 
+    ' A format with an image part and no crop template: Oku stores the sheet's whole image, and
+    ' Tablo Seç shows it.
+    <Fact>
+    Public Sub ASheetReadWithoutACropTemplateIsStoredWithItsImageAndButton14ShowsIt()
+        Dim f = Baglan()
+        Yanitla("Open=" & Ornek, "OK=Okunan")
+        f.Button15.PerformClick()
+        ' No crop template: as at the start.
+        Module1.SQLKullan = False : Module1.CropSayaci = 0
+        ReDim Module1.Parcalanacak(50, 1, 4)
+        Oku(Klasor, Sayfa)
+        f.ComboBox11.Text = "Okunan"
+        f.Button14.PerformClick()
+        Assert.Equal(New Drawing.Size(100, 80), CType(f.Grid2(4, 0).Value, Image).Size)
+    End Sub
+
+    <Fact>
+    Public Sub Button8DisconnectsSoAReadInsertsNoRow()
+        Ora("CREATE TABLE Kesik(NO VARCHAR2(3), CEVAP VARCHAR2(10), KITAPCIK VARCHAR2(1), BARKOD VARCHAR2(13), resim1 blob)")
+        Dim f = Baglan()
+        Module1.InsertKomutu = "INSERT INTO Kesik VALUES (:SQLALAN1, :SQLALAN2, :SQLALAN3, :SQLALAN4, :SQLALAN5)"
+        Module1.OracleKullan = True : Module1.SQLKullan = False
+        f.Button8.PerformClick()
+        Oku(Klasor, Sayfa)
+        Assert.Equal(0, Ora("Select * from Kesik"))
+    End Sub
+
     <Fact>
     Public Sub ComboBox10ListsTheColumnsOfTheChosenTable()
         Ora("CREATE TABLE Dersler(KOD VARCHAR2(5), ACIKLAMA VARCHAR2(20))")

@@ -51,6 +51,25 @@ Friend Module Ortak
         Return d
     End Function
 
+    ' The sample format beside the program, and a sheet of it that passes its checks.
+    Friend ReadOnly Ornek As String = Path.Combine(MyProject.Application.Info.DirectoryPath, "ornek.fmt")
+    Friend ReadOnly Sayfa As String = "F 9" & vbLf & "F 0" & New String("0"c, 46) & "9" & vbLf & "B 0000009" & vbLf & "C A 0003" & vbLf
+
+    ' Reads the sheets with the sample format through the main window's Oku into klasor\veri.txt;
+    ' the first sheet has a 100x80 front image.
+    Sub Oku(klasor As String, ParamArray sayfalar() As String)
+        Dim f = MyProject.Forms.Sek_Oku
+        f.Show()
+        Using b As New Bitmap(100, 80)
+            b.Save(Path.Combine(Hopper(sayfalar), "001F.jpg"), Imaging.ImageFormat.Jpeg)
+        End Using
+        Module1.MarkReaderHassasiyeti = False : Module1.SkewKullanilsin = False : Module1.SkewVar = False : Module1.BarkodVar = True
+        f.FmtYukle(Ornek)
+        Module1.AnaFolderAdi = klasor : Module1.ver_yol = klasor : Module1.Uzanti = "txt" : f.TextBox1.Text = "veri"
+        Module1.AyracKullanilsin = False : Module1.Dursun = 1 : Module1.CiftCikisTepsisiVar = False
+        f.Button2.PerformClick()
+    End Sub
+
     ' Opens the settings window of the running program on a tab.
     Function AyarlarAc(sekme As Integer) As Ayarlar
         MyProject.Forms.Sek_Oku.Show()

@@ -3,7 +3,6 @@ Imports sr8000hybrid.My
 <Collection("Program")>
 Public Class ReadTests
     Private ReadOnly Boxes As List(Of String) = Yanitla()
-    Private Shared ReadOnly Ornek As String = Path.Combine(MyProject.Application.Info.DirectoryPath, "ornek.fmt")
     Private ReadOnly Temp As String = BosKlasor("sr8000read")
 
     Public Sub New()
@@ -64,13 +63,6 @@ Public Class ReadTests
     ' stops the feed without asking, so neither it nor the third is handed on.
     <Fact>
     Public Sub ReadHandsOnPassingSheetsToTheDataFileAndTheDatabaseAndStopsOnAFault()
-        Dim f = MyProject.Forms.Sek_Oku
-        f.Show()
-        Dim d = Hopper("F 9" & vbLf & "F 0" & New String("0"c, 46) & "9" & vbLf & "B 0000009" & vbLf & "C A 0003" & vbLf,
-                       "F 9" & New String("0"c, 44) & "9" & vbLf & "F " & New String("0"c, 45) & "9" & vbLf, "F 9" & vbLf)
-        Using b As New Bitmap(100, 80)
-            b.Save(Path.Combine(d, "001F.jpg"), Imaging.ImageFormat.Jpeg)
-        End Using
         Environment.SetEnvironmentVariable("SR8000_DB_DIR", Temp)
         File.WriteAllBytes(Path.Combine(Temp, "READ.db"), {})
         Module1.OracleBaglantisi = New Oracle.DataAccess.Client.OracleConnection("Data Source=(DESCRIPTION=(CONNECT_DATA=(SERVICE_NAME=READ)))")
@@ -81,11 +73,8 @@ Public Class ReadTests
         File.WriteAllText(Path.Combine(Temp, "kes.txt"), "10=20=30=0=0" & vbLf)
         ReDim Module1.Parcalanacak(50, 1, 4)
         Module1.CropAc(Path.Combine(Temp, "kes.txt"))
-        f.FmtYukle(Ornek)
-        Module1.AnaFolderAdi = Temp : Module1.ver_yol = Temp : Module1.Uzanti = "txt" : f.TextBox1.Text = "veri"
-        Module1.AyracKullanilsin = False : Module1.Dursun = 1 : Module1.CiftCikisTepsisiVar = False
 
-        f.Button2.PerformClick()
+        Oku(Temp, Sayfa, "F 9" & New String("0"c, 44) & "9" & vbLf & "F " & New String("0"c, 45) & "9" & vbLf, "F 9" & vbLf)
 
         Module1.OracleKullan = False
         Assert.Empty(Boxes)

@@ -19,9 +19,11 @@ Public Class SifreAlResimlerTests
             Yanitla("Cancel")
             f.Command2.PerformClick()
             Assert.Equal("", f.Label1.Text)
-            Yanitla("OK=15.03.2024")
+            ' A day below 10 keeps its leading zero. The serial number's hex may be shorter than
+            ' eight digits.
+            Yanitla("OK=05.03.2024")
             f.Command2.PerformClick()
-            Assert.Matches("^1503-2024-[0-9A-F]{4}-[0-9A-F]{4}" & vbCrLf & "Lütfen Karşı Şifreyi giriniz$", f.Label1.Text)
+            Assert.Matches("^0503-2024-[0-9A-F]{1,4}-[0-9A-F]{0,4}" & vbCrLf & "Lütfen Karşı Şifreyi giriniz$", f.Label1.Text)
             Assert.NotEqual(-1, Module1.CheckIt("", " "))
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = kultur
@@ -68,12 +70,12 @@ Public Class SifreAlResimlerTests
     <Fact>
     Public Sub EveryJpgOfThePickedFolderIsRedrawnAtThePageSizeOfTheResolution()
         Jpeg(Path.Combine(Temp, "a1.jpg"), 400, 560)
-        Jpeg(Path.Combine(Temp, "b2.jpg"), 640, 480)
+        Jpeg(Path.Combine(Temp, "b2.JPG"), 640, 480)
         File.WriteAllBytes(Path.Combine(Temp, "c3.png"), {1, 2, 3})
         Dim f As New frmResimler
         Dim goruldu = Boyutlandir(f, f.RadioButton37, "50", Temp)
         Assert.Equal("2", f.Label1.Text)
-        For Each ad In {"a1.jpg", "b2.jpg"}
+        For Each ad In {"a1.jpg", "b2.JPG"}
             Using b = Image.FromFile(Path.Combine(Temp, ad))
                 Assert.Equal(New Drawing.Size(1245, 1755), b.Size)
                 Assert.Equal(ImageFormat.Jpeg.Guid, b.RawFormat.Guid)

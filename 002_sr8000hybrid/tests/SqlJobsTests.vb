@@ -11,10 +11,7 @@ Public Class SqlJobsTests
         Dim klasor = Path.Combine(Path.GetTempPath(), "sqljobs" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(klasor)
         File.WriteAllBytes(Path.Combine(klasor, "Okuma.db"), {})
-        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        l.Start()
-        Dim port = CType(l.LocalEndpoint, Net.IPEndPoint).Port
-        l.Stop()
+        Dim port = BosPort()
         Dim t As New Thread(Sub() SqlServer.SqlServer.Main({port.ToString(), klasor})) With {.IsBackground = True}
         t.Start()
         For i = 1 To 50
@@ -29,6 +26,14 @@ Public Class SqlJobsTests
         Sunucu = "localhost," & port
         Sql("master", "CREATE TABLE spt_values(x CHAR(1))")
     End Sub
+
+    ' A port on this machine that nothing listens on.
+    Private Shared Function BosPort() As Integer
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        BosPort = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+    End Function
 
     ' Runs a statement straight on the stand-in, to set up what a job reads.
     Private Shared Sub Sql(db As String, komut As String, ParamArray degerler As Object())
@@ -84,7 +89,7 @@ Public Class SqlJobsTests
     <Fact>
     Public Sub Button12WithAWrongServerSaysBaglantiKurulamadi()
         Dim goruldu = Yanitla("OK")
-        Baglan("yok.invalid")
+        Baglan("127.0.0.1," & BosPort())
         Assert.StartsWith(":Bağlantı kurulamadı", goruldu.Single())
     End Sub
 
@@ -183,6 +188,23 @@ Public Class SqlJobsTests
         Assert.False(Module1.SQLKullan)
         f.Command4.PerformClick()
         Assert.False(f.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub FrmBaglanButton13DisconnectsSoAReadInsertsNoRow()
+        Sql("master", "CREATE TABLE Kesik([NO] CHAR(3), CEVAP CHAR(10), KITAPCIK CHAR(1), BARKOD CHAR(13), resim1 varbinary(max))")
+        Baglan()
+        Module1.InsertKomutu = "INSERT INTO Kesik VALUES (@SQLALAN1, @SQLALAN2, @SQLALAN3, @SQLALAN4, @SQLALAN5)"
+        Module1.SQLKullan = True : Module1.OracleKullan = False
+        Dim f = MyProject.Forms.frmBaglan
+        f.Show()
+        f.Button13.PerformClick()
+        f.Close()
+        Oku(BosKlasor("sr8000kesik"), Sayfa)
+        Using c As New SqlConnection("server=" & Sunucu & ";uid=sa;pwd=x;database=master")
+            c.Open()
+            Assert.Equal(0, CInt(New SqlCommand("SELECT COUNT(*) FROM Kesik", c).ExecuteScalar()))
+        End Using
     End Sub
 
     ' A sheet whose first field is marked for validation, looked up in a table's Kod column.

@@ -32,6 +32,25 @@ Public Class StartTests
         Assert.Equal(25, Module1.OkumaAdedi)
     End Sub
 
+    ' Without markreader.ini a first save and a restart keep the look the window opens with.
+    <Fact>
+    Public Sub AFirstSaveAndARestartKeepTheOpeningColours()
+        MyProject.Forms.Sek_Oku = Nothing
+        Dim f = AnaPencere()
+        Dim ini = Path.Combine(Module1.AnaFolderAdi, "markreader.ini")
+        Assert.False(File.Exists(ini))
+        Dim acilis = f.BackColor.ToArgb()
+        Try
+            Module1.AyarKaydet("markreader.ini")
+            MyProject.Forms.Sek_Oku = Nothing
+            f = AnaPencere()
+            Assert.Equal(acilis, f.BackColor.ToArgb())
+            Assert.Equal(Color.Black.ToArgb(), f.ForeColor.ToArgb())
+        Finally
+            File.Delete(ini)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub StartWithoutALicenceFileRunsAsDemo()
         Assert.False(File.Exists(Path.Combine(System.Windows.Forms.Application.StartupPath, "sys4104h.dll")))

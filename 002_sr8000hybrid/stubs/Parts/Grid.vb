@@ -8,6 +8,27 @@ Public Class Grid
         RowHeadersVisible = False
     End Sub
 
+    ' The grid keeps the size it is given, whatever AutoSize is set to.
+    Public Overrides Property AutoSize As Boolean
+        Get
+            Return False
+        End Get
+        Set(value As Boolean)
+        End Set
+    End Property
+
+    ' The background and the cells are painted in BackColor and ForeColor.
+    Protected Overrides Sub OnBackColorChanged(e As EventArgs)
+        MyBase.OnBackColorChanged(e)
+        BackgroundColor = BackColor
+        DefaultCellStyle.BackColor = BackColor
+    End Sub
+
+    Protected Overrides Sub OnForeColorChanged(e As EventArgs)
+        MyBase.OnForeColorChanged(e)
+        DefaultCellStyle.ForeColor = ForeColor
+    End Sub
+
     ' While False, painting is held back.
     Public Property Redraw As Boolean
         Get
