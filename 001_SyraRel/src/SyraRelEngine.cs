@@ -51,7 +51,7 @@ namespace SyraRel
         public static int SYRARELTYPE_MSI = 0x00100000;
         public static int SYRARELTYPE_UPCE = 0x00200000;
         public static int SYRARELTYPE_PHARMACODE = 0x00400000;
-        public static int SYRARELTYPE_GS1DATABAR = 0x00400000;
+        public static int SYRARELTYPE_GS1DATABAR = 0x00800000;
         public static int SYRARELTYPE_ALL_1D = 0x0080FFFF;
 
         // 

@@ -193,6 +193,31 @@ public class SyraRelEngineTests
         }
     }
 
+    // GS1 DataBar (omnidirectional) of 0950110153000: its 46 element widths, a space first.
+    const string DataBar = "1151115111382114121113213212123116522312132211";
+
+    [Fact]
+    public void DataBarAndPharmacodeAreSelectedApart()
+    {
+        using (SyraRelEngine engine = Licensed())
+        {
+            Bitmap bitmap = new Bitmap(300, 140);
+            using (Graphics g = Graphics.FromImage(bitmap))
+            {
+                g.Clear(Color.White);
+                for (int i = 0, x = 40; i < DataBar.Length; x += (DataBar[i] - '0') * 2, i++)
+                    if (i % 2 == 1)
+                        g.FillRectangle(Brushes.Black, x, 20, (DataBar[i] - '0') * 2, 100);
+            }
+            engine.SetReadInputTypes(SyraRelEngine.SYRARELTYPE_PHARMACODE);
+            Assert.Equal(0, engine.ReadBitmap(bitmap));
+            engine.SetReadInputTypes(SyraRelEngine.SYRARELTYPE_GS1DATABAR);
+            Assert.Equal(1, engine.ReadBitmap(bitmap));
+            Assert.Equal(SyraRelEngine.SYRARELTYPE_GS1DATABAR, engine.GetResultType(0));
+            Assert.Equal("09501101530003", engine.GetResultValue(0));
+        }
+    }
+
     [Fact]
     public void DirectionFilterKeepsOnlyTheAskedDirections()
     {
