@@ -1396,15 +1396,21 @@ namespace SyraRel
                     Mutex copyMutex = null;
                     // The named mutex "syrarel.dll" keeps processes that share this folder from
                     // writing the file at the same time. If it exists, this waits on it. Otherwise
-                    // the catch creates it, asking for initial ownership.
+                    // the catch creates it (or opens it, when another process created it first)
+                    // and waits on it too.
                     try
                     {
                         copyMutex = System.Threading.Mutex.OpenExisting("syrarel.dll");
                         copyMutex.WaitOne();
                     }
+                    catch (AbandonedMutexException)
+                    {
+                        // Its owner ended without releasing it: the wait took the ownership.
+                    }
                     catch
                     {
-                        copyMutex = new Mutex(true, "syrarel.dll");
+                        copyMutex = new Mutex(false, "syrarel.dll");
+                        copyMutex.WaitOne();
                     }
 
                     try
@@ -1421,8 +1427,9 @@ namespace SyraRel
                     }
 
                     // Releases the ownership taken above before the load, so other processes
-                    // waiting to copy can continue.
+                    // waiting to copy can continue, and closes this process's handle.
                     copyMutex.ReleaseMutex();
+                    copyMutex.Dispose();
                 }
 
                 try
