@@ -37,8 +37,8 @@ Partial Module Module1
     Public Barkod10lu() As String
     ''' <summary>
     ''' Fills Cozum(FmtSayaci, field) for every field of the current layout, choosing by Goster
-    ''' type, PSekil, BarkodVar and VerticalFills. It always returns 0. An exception ends the loop,
-    ''' and the remaining fields keep their earlier Cozum values.
+    ''' type, PSekil, BarkodVar and VerticalFills. It returns 0, or 1 when an exception ends the
+    ''' loop, which leaves the remaining fields with their earlier Cozum values.
     ''' </summary>
     Function isaretcoz() As Integer
         Dim cevap As Integer
@@ -161,6 +161,7 @@ Partial Module Module1
                 End If
             Next
         Catch ex As Exception
+            cevap = 1
         End Try
         Return cevap
     End Function

@@ -271,6 +271,7 @@ continue2:
                             Else
                                 DursunKarari = True
                                 TepsiKarari = True
+                                no_problem = False
                             End If
 devamet2:
                         End If
@@ -576,7 +577,7 @@ devamet3:
             Next SatSayisi
 bitirsin:
         Catch ex As Exception
-
+            no_problem = False
         End Try
 
 

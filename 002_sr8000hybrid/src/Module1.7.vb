@@ -65,6 +65,7 @@ Partial Module Module1
                     Cozx = Obj1
                 End If
                 If Sekm = 0 Then
+                    Obj1 = ""
                     For k = Len(Cozx) To 1 Step -1
                         Obj1 = Obj1 & Mid(Cozx, k, 1)
                     Next
@@ -99,6 +100,7 @@ Partial Module Module1
                     Cozx = Obj1
                 End If
                 If Sekm = 0 Then
+                    Obj1 = ""
                     For k = Len(Cozx) To 1 Step -1
                         Obj1 = Obj1 & Mid(Cozx, k, 1)
                     Next
@@ -391,7 +393,7 @@ KUTUCIKSONUC: YUSBDikCoz = CozS
         If MEMDinamikAnaliz = True Then
             If dinamik = 1 Then YogAlt = DinamikAlt
         End If
-        If Trim(Cozx = "") = True Then Cozx = "ABCÇDEFGĞHIİJKLMNOÖPRSŞTUÜVYZ"
+        If Trim(Cozx) = "" Then Cozx = "ABCÇDEFGĞHIİJKLMNOÖPRSŞTUÜVYZ"
         Sekm = 0
         If InStr(Cozx, "~") = 0 Then
         Else
@@ -430,6 +432,7 @@ KUTUCIKSONUC: YUSBDikCoz = CozS
                     For k = Len(Cozx) To 1 Step -1
                         Obj1 = Obj1 & Mid(Cozx, k, 1)
                     Next
+                    Cozx = Obj1
                 End If
             Case "AL"
                 SatirS = x1
@@ -446,9 +449,12 @@ KUTUCIKSONUC: YUSBDikCoz = CozS
                         Cozx = Obj1
                     End If
                 Else
+                    ' The back's reversal cancels the L reversal, so only a "~" alphabet, which the
+                    ' front leaves as it is, runs reversed on the back.
                     For k = Len(Cozx) To 1 Step -1
                         Obj1 = Obj1 & Mid(Cozx, k, 1)
                     Next
+                    If Sekm = 1 Then Cozx = Obj1
                 End If
             Case "YL"
                 SatirGrup = -1
@@ -468,6 +474,7 @@ KUTUCIKSONUC: YUSBDikCoz = CozS
                     For k = Len(Cozx) To 1 Step -1
                         Obj1 = Obj1 & Mid(Cozx, k, 1)
                     Next
+                    If Sekm = 1 Then Cozx = Obj1
                 End If
         End Select
         If esigi = 0 Then esigi = 1
@@ -656,9 +663,9 @@ KUTUCIKSONUC: YUSBYanCoz = CozS
                     End If
                 End If
             Next
-            ' Rows advance by 1 whatever SatAralik is. Columns run from y1 to y2 with no direction
-            ' sign.
-            SatirA = SatirA + 1
+            ' Rows advance by SatAralik, as columns do by SutAralik. Both run from the lower bound
+            ' up, with no direction sign.
+            SatirA = SatirA + SatAralik
             If dinamik = 1 Then
                 If YAYKx > 0 Then
                     koyuluksayaci = koyuluksayaci + 1

@@ -56,8 +56,8 @@ Partial Module Module1
         kutubosmu = False
 
         x = x1
-        ' y holds the darkest reading accepted so far and is not reset per row. A later mark is
-        ' taken only if it is darker than every earlier one; otherwise the placeholder is written.
+        ' y is the floor a box must pass to give its letter; it never rises, so every mark above it
+        ' gives its letter, however dark the marks before it.
         y = YogAlt
         CozulenString = ""
         While x <= x2
@@ -78,9 +78,7 @@ Partial Module Module1
                 End If
 
                 ' Boxes per row. With y1 = 1, y2 = 9 and SutAralik = 2 this gives 5. A box at row
-                ' x1 + 2 with SatAralik = 2 and i = 5 then gets c = 1 * 5 + 2 + 1 = 8. The "/"
-                ' yields a Double that rounds half to even when stored in an Integer, so off-step
-                ' rows round to the nearest group: 0.5 becomes 0 and 1.5 becomes 2.
+                ' x1 + 2 with SatAralik = 2 and i = 5 then gets c = 1 * 5 + 2 + 1 = 8.
                 kutusira = ((y2 - y1) / SutAralik) + 1
                 o = (x - x1) / SatAralik
                 koy = (i - y1) / SutAralik
@@ -94,7 +92,6 @@ Partial Module Module1
                         If e > y Then
 
                             If Mid$(cozyapilan, c, 1) <> " " Then
-                                y = e
                                 CozulenString = CozulenString & Mid$(Cozx, c, 1)
                             End If
 
@@ -136,7 +133,7 @@ Partial Module Module1
                 End If
             Next i
 
-            x = x + 1
+            x = x + SatAralik
             ' Running totals are updated only when dinamik = 1.
             If dinamik = 1 Then
                 If s > 0 Then
@@ -311,7 +308,7 @@ Partial Module Module1
                 End If
             Next i
 
-            x = x + 1
+            x = x + SatAralik
             If dinamik = 1 Then
                 If s > 0 Then
                     koyuluksayaci = koyuluksayaci + 1

@@ -84,6 +84,7 @@ Module Module8000
 
 
                 If sekil = 0 Then
+                    ch = ""
                     j = Len(Cozx)
                     While j >= 1
                         ch = ch & Mid(Cozx, j, 1)
@@ -121,6 +122,7 @@ Module Module8000
                 End If
 
                 If sekil = 0 Then
+                    ch = ""
                     j = Len(Cozx)
                     While j >= 1
                         ch = ch & Mid(Cozx, j, 1)
@@ -474,6 +476,7 @@ Module Module8000
                         ch = ch & Mid(Cozx, j, 1)
                         j = j - 1
                     End While
+                    Cozx = ch
                 End If
             Case "AL"
                 altsat = 1 : ox1 = x1 : ox2 = x2
@@ -488,11 +491,14 @@ Module Module8000
                         Cozx = ch
                     End If
                 Else
+                    ' The back's reversal cancels the L reversal, so only a "~" alphabet, which the
+                    ' front leaves as it is, runs reversed on the back.
                     j = Len(Cozx)
                     While j >= 1
                         ch = ch & Mid(Cozx, j, 1)
                         j = j - 1
                     End While
+                    If yok = 1 Then Cozx = ch
                 End If
             Case "YL"
                 altsat = -1 : altsut = -1
@@ -513,6 +519,7 @@ Module Module8000
                         ch = ch & Mid(Cozx, j, 1)
                         j = j - 1
                     End While
+                    If yok = 1 Then Cozx = ch
                 End If
         End Select
         If esigi = 0 Then esigi = 1
@@ -683,7 +690,7 @@ Module Module8000
         Else
             kutuekle = Bosluk
         End If
-        ' j always steps by 1. SutAralik must be positive and nonzero, because it is the For step
+        ' j steps by SatAralik. SutAralik must be positive and nonzero, because it is the For step
         ' and a divisor, and this decoder sets no default for it.
         While j <= x2
             maxyogunluk = 0
@@ -743,7 +750,7 @@ Module Module8000
                     End If
                 End If
             Next
-            j = j + 1
+            j = j + SatAralik
             If dinamik = 1 Then
                 If maxyogunluk > 0 Then
                     koyuluksayaci = koyuluksayaci + 1 ' dinamik formülde kullanılacak
@@ -815,12 +822,10 @@ Module Module8000
                 miktar = (p3 * p2) + miktarsut + 1
                 If p1 > CutoffLevel Then
                     If esigi = 0 Then
-                        ' AltLimit rises with each letter, so a letter is added only for a reading
-                        ' darker than every earlier one. Example: AltLimit 3 with readings 5, 8, 8
-                        ' gives letter, letter, filler.
+                        ' AltLimit never rises, so every reading above it adds its letter. Example:
+                        ' AltLimit 3 with readings 5, 8, 8 gives three letters.
                         If p1 > AltLimit Then
                             If Mid(koycoz, miktar, 1) <> " " Then
-                                AltLimit = p1
                                 kutuekleme = kutuekleme & Mid(Cozx, miktar, 1)
                             End If
                         Else
@@ -855,7 +860,7 @@ Module Module8000
                     End If
                 End If
             Next
-            j = j + 1
+            j = j + SatAralik
             If dinamik = 1 Then
                 If maxyogunluk > 0 Then
                     koyuluksayaci = koyuluksayaci + 1 ' dinamik formülde kullanılacak
@@ -1005,7 +1010,7 @@ Module Module8000
                 End If
 
             Next
-            j = j + 1
+            j = j + SatAralik
 
             If dinamik = 1 Then
                 If maxyogunluk > 0 Then
@@ -1792,7 +1797,7 @@ Module Module8000
                     End If
                 End If
             Next
-            j = j + 1
+            j = j + SatAralik
             If dinamik = 1 Then
                 If maxyogunluk > 0 Then
                     koyuluksayaci = koyuluksayaci + 1 ' dinamik formülde kullanılacak

@@ -255,7 +255,7 @@ Public Class Sek_Oku
         Dim Gecti As Boolean = True
         For F = 1 To ToplamFmtSayaci
             FmtSayaci = F
-            isaretcoz()
+            If isaretcoz() <> 0 Then Gecti = False
             If GosterKontrol() = 1 Or Not no_problem Then Gecti = False
         Next
         If Gecti Then Aktar(Resim)

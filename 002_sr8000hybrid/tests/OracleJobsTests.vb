@@ -188,4 +188,13 @@ Public Class OracleJobsTests
         Assert.False(Module1.no_problem)
         Assert.Equal("sr8000hybrid:Hatalı kodlanan alan var (Kod)! Kaydedilsin mi?", goruldu(0))
     End Sub
+
+    ' A lookup that cannot run, here on a closed connection, fails the sheet instead of passing it.
+    <Fact>
+    Public Sub GosterKontrolFailsTheSheetWhenTheLookupCannotRun()
+        Assert.Equal(0, Dogrula("A1234", True))
+        Module1.OracleBaglantisi.Close()
+        Assert.Equal(0, Module1.GosterKontrol())
+        Assert.False(Module1.no_problem)
+    End Sub
 End Class

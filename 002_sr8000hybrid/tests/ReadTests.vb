@@ -20,6 +20,18 @@ Public Class ReadTests
         Return g
     End Function
 
+    ' Loads a format of the given field lines, sets the marks of both faces, decodes and returns the
+    ' fields' answers.
+    Private Function Coz(onYuz As Byte(), arkaYuz As Byte(), ParamArray alanlar() As String) As String()
+        Dim f = Path.Combine(Temp, "alanlar.fmt")
+        File.WriteAllLines(f, {"FMT;0;10"}.Concat(alanlar))
+        MyProject.Forms.Sek_Oku.FmtYukle(f)
+        Module1.MarkingsOn = onYuz : Module1.MarkingsArka = arkaYuz
+        Module1.FmtSayaci = 1
+        Module1.isaretcoz()
+        Return Enumerable.Range(1, alanlar.Length).Select(Function(i) Module1.Cozum(1, i)).ToArray()
+    End Function
+
     <Fact>
     Public Sub FormatFileLoadsEachFormatAndItsFieldsInOrder()
         Dim f = Path.Combine(Temp, "iki.fmt")
@@ -89,5 +101,59 @@ Public Class ReadTests
             Assert.False(r.Read())
         End Using
         Module1.OracleBaglantisi.Close()
+    End Sub
+
+    ' The back (face 2) turns each field's letter order: a column read up (GY, LY) then runs down as
+    ' GA does on the front, and a row read across (YG) runs reversed as AG does on the back. An L
+    ' read already runs reversed on the front, so on the back it runs as written, and a "~"
+    ' alphabet, not reversed for L on the front, runs reversed. One mark, in row 1 and column 1.
+    <Fact>
+    Public Sub IsaretcozTurnsEachDirectionsLetterOrderOnTheBack()
+        Dim alan = Function(yon As String, satir2 As Integer, sutun2 As Integer, harfler As String) _
+            yon & ";Z;;" & yon & ";2;1;" & satir2 & ";1;" & sutun2 & ";4;15;1;1;" & harfler & ";1;0;1;;;;;0;"
+        Assert.Equal({"A", "A", "D", "A", "Z", "Z"},
+                     Coz(Grid(), Grid(1, 1), alan("GY", 4, 1, "ABCD"), alan("LY", 4, 1, "ABCD"), alan("YG", 1, 4, "ABCD"),
+                         alan("AL", 1, 4, "ABCD"), alan("AL", 1, 4, "~"), alan("YL", 1, 4, "~")))
+    End Sub
+
+    ' A row read whose letters are all spaces takes the default alphabet.
+    <Fact>
+    Public Sub IsaretcozReadsABlankAlphabetAsTheDefault()
+        Assert.Equal({"B"}, Coz(Grid(1, 2), Grid(), "BOS;Z;;AG;1;1;1;1;4;4;15;1;1;    ;1;0;1;;;;;0;"))
+    End Sub
+
+    ' Boxes: two fields of rows two apart, one on the odd rows and one on the even rows, each read
+    ' only on its own rows; and a multi-answer box (type C) with two marks as dark as each other.
+    <Fact>
+    Public Sub IsaretcozReadsBoxesOnTheirOwnRowsAndKeepsEveryMultiAnswer()
+        Assert.Equal({"D", "E", "AC"},
+                     Coz(Grid(3, 2, 6, 1, 8, 1, 8, 3), Grid(), "TEK;Z;;KD;1;1;5;1;2;4;15;2;1;ABCDEF;1;0;1;;;;;0;",
+                         "CIFT;Z;;KD;1;2;6;1;2;4;15;2;1;ABCDEF;1;0;1;;;;;0;", "COK;C;;KD;1;8;8;1;4;4;15;1;1;ABCD;4;0;0;;;;;0;"))
+    End Sub
+
+    ' With Dursun set, a W field holding a blank stops the feed without asking and fails the sheet.
+    <Fact>
+    Public Sub GosterKontrolFailsABlankWFieldWithoutAsking()
+        Coz(Grid(), Grid(), "W;W;;GA;1;1;10;1;2;4;15;1;1;0123456789;2;0;1;;;;;0;")
+        Module1.Dursun = 1 : Module1.CiftCikisTepsisiVar = False
+        Assert.Equal(0, Module1.GosterKontrol())
+        Assert.False(Module1.no_problem)
+    End Sub
+
+    ' A counter that is no number ends the decoding at its field; the sheet, whose later fields are
+    ' left undecoded, is not handed on.
+    <Fact>
+    Public Sub ReadHandsOnNoSheetWhoseFieldsCouldNotAllBeDecoded()
+        Dim fmt = Path.Combine(Temp, "sayac.fmt")
+        File.WriteAllLines(fmt, {"FMT;0;10", "SIRA;R;;;1;0;0;0;0;0;0;0;0;;4;0;0;;;;A1;0;", File.ReadAllLines(Ornek)(1)})
+        Dim f = MyProject.Forms.Sek_Oku
+        f.Show()
+        f.FmtYukle(fmt)
+        Hopper(Sayfa)
+        Module1.AnaFolderAdi = Temp : Module1.ver_yol = Temp : Module1.Uzanti = "txt" : f.TextBox1.Text = "veri"
+        Module1.AyracKullanilsin = False : Module1.Dursun = 1 : Module1.OracleKullan = False : Module1.SQLKullan = False
+        f.Button2.PerformClick()
+        Assert.Empty(Boxes)
+        Assert.False(File.Exists(Path.Combine(Temp, "veri.txt")))
     End Sub
 End Class
