@@ -83,6 +83,8 @@ Public Class ReadTests
         Module1.InsertKomutu = "INSERT INTO T(NO, CEVAP, KITAPCIK, BARKOD, resim1) VALUES (:SQLALAN1, :SQLALAN2, :SQLALAN3, :SQLALAN4, :SQLALAN5)"
         Module1.OracleKullan = True : Module1.SQLKullan = False
         File.WriteAllText(Path.Combine(Temp, "kes.txt"), "10=20=30=0=0" & vbLf)
+        ' The main window's first Load allocates the regions afresh, so it comes first.
+        MyProject.Forms.Sek_Oku.Show()
         ReDim Module1.Parcalanacak(50, 1, 4)
         Module1.CropAc(Path.Combine(Temp, "kes.txt"))
 
