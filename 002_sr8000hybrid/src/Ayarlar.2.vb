@@ -202,8 +202,13 @@ Partial Friend Class Ayarlar
         On Error Resume Next
 
         Sifrele()
+        ' Sifrele has no error trap and AyarKaydet leaves its error in Err, so each failed write is
+        ' shown, titled with its file, and the saved label only when both files were written.
+        Dim yazildi As Boolean = (Err.Number = 0)
+        If Not yazildi Then MsgBox(Err.Description, MsgBoxStyle.Critical, "sifreyonetimi.ini")
         AyarDosyaAdi = "markreader.ini"
         AyarKaydet(AyarDosyaAdi)
+        If Err.Number <> 0 Then yazildi = False : MsgBox(Err.Description, MsgBoxStyle.Critical, AyarDosyaAdi)
         DilDegis()
 
         DogrulamaTablosu = ""
@@ -221,8 +226,10 @@ Partial Friend Class Ayarlar
             End If
         End If
 
-        Label80.Visible = True
-        Timer1.Enabled = True
+        If yazildi Then
+            Label80.Visible = True
+            Timer1.Enabled = True
+        End If
 
     End Sub
 

@@ -43,10 +43,13 @@ Partial Class Ayarlar
             ComboBox2.Items.Add(Optikler(i, 1) & " - " & Optikler(i, 2))
         Next i
         FileClose(2)
+        ' A failed write is left in Err and shown, titled with its file; so is AyarKaydet's below.
+        If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical, "optikler.ini")
         ' The per-template settings file is numbered from 1. nerdeyim 0 gives markreader1.ini,
         ' because Trim removes the leading space Str puts before positive numbers.
         AyarDosyaAdi = "markreader" & Trim(Str(nerdeyim + 1)) & ".ini"
         AyarKaydet(AyarDosyaAdi)
+        If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical, AyarDosyaAdi)
         ' Clearing the combo boxes above lost the selection, so the saved template is selected
         ' again here.
         ComboBox2.SelectedIndex = nerdeyim

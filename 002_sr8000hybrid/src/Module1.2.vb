@@ -145,8 +145,9 @@ Partial Module Module1
         ' FileOpen raises an error if another open file already uses number 73. Code that calls
         ' this must not hold that number open.
         Dim dosyano2 As Integer = 73
-        ' Every failing step is skipped and the method never throws to the caller. A PrintLine
-        ' that fails writes nothing, so all later values land one line higher than their slot.
+        ' Every failing step is skipped and the method never throws to the caller; the last error
+        ' stays in Err for the caller to check. A PrintLine that fails writes nothing, so all later
+        ' values land one line higher than their slot.
         On Error Resume Next
         Err.Clear()
         ' Output mode creates the file or empties an existing one. A failure partway through
@@ -309,8 +310,7 @@ Partial Module Module1
         PrintLine(dosyano2, ZamanAsimiStr)
         PrintLine(dosyano2, CozunurlukKontrol)
         ' Errors are skipped, so the close runs even when writes failed. That releases file number
-        ' 73 for the next use.
-        Err.Clear()
+        ' 73 for the next use, and Err still tells the caller of a failed write.
         FileClose(dosyano2)
     End Sub
 

@@ -101,13 +101,13 @@ Partial Module Module1
                 End If
             End If
 
-            ' On error, Printeri is zeroed but Check4 is left as it was. Only the "False"/other
-            ' branches set the check box.
+            ' On error, Printeri is zeroed and the printer is off, Check4 too.
             deger = Trim(LineInput(29))
             If Err.Number <> 0 Then
                 Err.Clear()
                 Printeri = 0
                 PrinterKullanilsin = False
+                Ayarlar.Check4.Checked = False
             Else
                 If deger = "False" Then
                     PrinterKullanilsin = False
@@ -568,8 +568,11 @@ Partial Module Module1
             DosyaYoluEklensin = Val(deger)
 
             deger = LineInput(29)
-            ' No Err check and no trimming. If the read fails, deger keeps the previous line's
-            ' text and that text goes into DosyaIlave.
+            ' No trimming. A file that ends before this line gives an empty text.
+            If Err.Number <> 0 Then
+                Err.Clear()
+                deger = ""
+            End If
             DosyaIlave = deger
             Sek_Oku.TextBox11.Text = deger
 
@@ -1412,16 +1415,15 @@ Partial Module Module1
                         OnMavi(3) = 0
                 End Select
             End If
-            ' The line is consumed, but MarkReaderHassasiyeti and CheckBox14 end up False on both
-            ' branches.
+            ' A missing line or "False" leaves MarkReaderHassasiyeti and CheckBox14 off.
             deger = Trim(LineInput(29))
             If Err.Number <> 0 Then
                 Err.Clear()
                 MarkReaderHassasiyeti = False
                 Ayarlar.CheckBox14.Checked = False
             Else
-                MarkReaderHassasiyeti = False
-                Ayarlar.CheckBox14.Checked = False
+                MarkReaderHassasiyeti = (deger <> "False")
+                Ayarlar.CheckBox14.Checked = MarkReaderHassasiyeti
             End If
             ' Runs only after all three colour slots have been filled from the file.
             RenkAyarla()
@@ -1575,19 +1577,9 @@ Partial Module Module1
             deger = Trim(deger)
             ZamanAsimiStr = deger
             Ayarlar.TextBox2.Text = ZamanAsimiStr.ToString
-            Dim strZamanAsimi As String
-            ' Builds a d:hh:mm:ss text so the stored number is read as seconds. "5" becomes
-            ' "0:00:00:05", which is 5 seconds, and "30" becomes "0:00:00:30". An empty value
-            ' gives "0:00:00:0", which is zero.
-            If Len(ZamanAsimiStr) < 2 Then
-                strZamanAsimi = "0:00:00:0" + ZamanAsimiStr
-            Else
-                strZamanAsimi = "0:00:00:" + ZamanAsimiStr
-            End If
-            ' TimeSpan.Parse accepts seconds 0 to 59 only. A value such as "75" makes the parse
-            ' fail; under Resume Next, ZamanAsimi then keeps its previous value while the text box
-            ' still shows "75".
-            ZamanAsimi = TimeSpan.Parse(strZamanAsimi)
+            ' The stored number is seconds, read with Val as AyarKaydet does: "90" is 90 seconds,
+            ' and an empty value gives zero.
+            ZamanAsimi = TimeSpan.FromSeconds(Val(ZamanAsimiStr))
             deger = LineInput(29)
             If Err.Number <> 0 Then
                 Err.Clear()

@@ -399,12 +399,15 @@ AcikAnahtarOku:
         If gelen = "" Then Exit Sub
         Err.Clear()
 
+        ' A file that is missing or locked ends the sub quietly; later lines run without a trap.
+        On Error Resume Next
         Dim objReader As New System.IO.StreamReader(gelen, System.Text.Encoding.GetEncoding("UTF-8"))
         If Err.Number <> 0 Then
             objReader.Close()
             Err.Clear()
             Exit Sub
         End If
+        On Error GoTo 0
         ' CropSayaci ends as the number of regions read.
         CropSayaci = 0
 

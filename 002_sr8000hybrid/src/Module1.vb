@@ -18,8 +18,8 @@ Public Sub AyarKaydet(ByVal dosyaadiayar As String)
         maxsor3 = 39
         ' Any runtime error from here on is skipped and the next line runs. If CSng or CInt fails
         ' on a blank or non-numeric box, that variable keeps its previous value. If the file
-        ' cannot be opened, every PrintLine below fails silently: nothing is written and no
-        ' message is shown.
+        ' cannot be opened, every PrintLine below fails: nothing is written, and the error is left
+        ' in Err for the caller to show.
         On Error Resume Next
 
         ' In each option group, if no button is checked the variable keeps its value from before
@@ -508,7 +508,7 @@ Public Sub AyarKaydet(ByVal dosyaadiayar As String)
         End If
 
         If Ayarlar.CheckBox14.Checked = True Then
-            MarkReaderHassasiyeti = False
+            MarkReaderHassasiyeti = True
         Else
             MarkReaderHassasiyeti = False
         End If
@@ -565,8 +565,8 @@ Public Sub AyarKaydet(ByVal dosyaadiayar As String)
             CozunurlukKontrol = 0
         End If
 
-        ' Clears any error left by the collection steps, so Err after this point reflects only the
-        ' file writing.
+        ' Clears any error left by the collection steps, so Err after this point, and for the caller
+        ' after the return, reflects only the file writing.
         Err.Clear()
 
         ' OpenMode.Output creates the file or empties an existing one before any line is written.

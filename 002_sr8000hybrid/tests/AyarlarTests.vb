@@ -54,6 +54,8 @@ Public Class AyarlarTests
         f.RadioButton12.Checked = True
         f.CheckBox18.Checked = True
         f.TextBox68.Text = "yonetici"
+        f.CheckBox14.Checked = True
+        f.TextBox2.Text = "90"
         f.Button1.PerformClick()
         Assert.True(File.Exists(Yol("markreader.ini")))
         Assert.True(File.Exists(Yol("sifreyonetimi.ini")))
@@ -65,13 +67,60 @@ Public Class AyarlarTests
         Loop
         Assert.False(f.Label80.Visible)
 
+        Module1.MarkReaderHassasiyeti = False : Module1.ZamanAsimi = TimeSpan.Zero
         f = Ac()
         Assert.Equal("Metin1", f.Text12.Text)
         Assert.True(f.Check3.Checked)
         Assert.True(f.RadioButton12.Checked)
+        Assert.True(f.CheckBox14.Checked And Module1.MarkReaderHassasiyeti)
+        Assert.Equal(TimeSpan.FromSeconds(90), Module1.ZamanAsimi)
         f.CheckBox18.Checked = False
         f.Button1.PerformClick()
         Assert.False(File.Exists(Yol("sifreyonetimi.ini")))
+    End Sub
+
+    ' A folder where a file should be cannot be written, not even by root.
+    <Fact>
+    Public Sub AFailedWriteShowsItsErrorInsteadOfTheSavedLabel()
+        Hazirla()
+        Dim f = Ac()
+        Directory.CreateDirectory(Yol("markreader.ini"))
+        Directory.CreateDirectory(Yol("sifreyonetimi.ini"))
+        Directory.CreateDirectory("optikler.ini")
+        Try
+            f.CheckBox18.Checked = True
+            Dim goruldu = Yanitla()
+            f.Button1.PerformClick()
+            Assert.Equal({"sifreyonetimi.ini", "markreader.ini"}, goruldu.Select(Function(k) k.Split(":"c)(0)))
+            Assert.False(f.Label80.Visible)
+
+            f.TabControl1.SelectedIndex = 2
+            f.ComboBox2.SelectedIndex = 2
+            f.TextBox12.Text = "Form A"
+            goruldu = Yanitla()
+            f.Button3.PerformClick()
+            Assert.StartsWith("optikler.ini:", goruldu.Single())
+
+            Module1.SadeceAyarKaydet("markreader.ini")
+            Assert.NotEqual(0, Err.Number)
+        Finally
+            Directory.Delete("optikler.ini")
+            BosKlasor("ayarlartest")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ACropTemplateThatIsLockedIsPickedWithoutAnError()
+        Hazirla()
+        Dim f = Ac()
+        f.TabControl1.SelectedIndex = 2
+        Dim sablon = Yol("kirp.txt")
+        File.WriteAllLines(sablon, {"10=20=30"})
+        Using kilitli As New FileStream(sablon, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            Yanitla("Open=" & sablon)
+            f.Button5.PerformClick()
+        End Using
+        Assert.Equal(sablon, f.TextBox15.Text)
     End Sub
 
     <Fact>
