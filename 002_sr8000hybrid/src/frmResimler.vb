@@ -43,6 +43,8 @@ Public Class frmResimler
             For Each fiC In fileC
                 Dim filename As String
                 filename = fiC.FullName
+                ' Each file's errors are its own.
+                Err.Clear()
 
 
                 Dim stream As System.IO.FileStream = _
@@ -52,10 +54,6 @@ Public Class frmResimler
 System.Drawing.Bitmap.FromStream(stream)
                 Clipboard.SetImage(resimC)
 
-
-                ' The source file is closed before Save writes the resized image over the same
-                ' path.
-                stream.Close()
 
                 Dim yeni_resimC As Bitmap
 
@@ -115,6 +113,10 @@ System.Drawing.Bitmap.FromStream(stream)
                     g.DrawImage(resimC, New System.Drawing.Rectangle(0, 0, boyX, boyY), 0, 0, resimC.Width, resimC.Height, GraphicsUnit.Pixel)
                 End Using
 
+                ' The image reads from its stream until it is drawn. The source file is closed
+                ' before Save writes the resized image over the same path.
+                stream.Close()
+
 
                 Dim compres As Long
 
@@ -145,8 +147,13 @@ System.Drawing.Bitmap.FromStream(stream)
                 myEncoderParameter = New System.Drawing.Imaging.EncoderParameter(myEncoder, compres)
                 myEncoderParameters.Param(0) = myEncoderParameter
 
-                yeni_resimC.Save(filename, myImageCodecInfo, myEncoderParameters)
+                ' A file that could not be read or drawn is not saved over; a failed file shows its
+                ' error, titled with its path, and is not counted.
+                If Err.Number = 0 Then yeni_resimC.Save(filename, myImageCodecInfo, myEncoderParameters)
+                If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical, filename) : Continue For
 
+                ' The source stays with the clipboard; the resized copy is freed at once.
+                yeni_resimC.Dispose()
                 resimC = Nothing
 
                 i = i + 1
@@ -157,7 +164,7 @@ System.Drawing.Bitmap.FromStream(stream)
 
             Next
 
-            MsgBox("işlem tamam")
+            If i = fileC.Length Then MsgBox("işlem tamam")
         Else
             MessageBox.Show("Dosya seçilmedi.")
         End If

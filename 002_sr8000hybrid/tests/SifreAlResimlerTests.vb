@@ -87,6 +87,19 @@ Public Class SifreAlResimlerTests
     End Sub
 
     <Fact>
+    Public Sub AJpgThatCannotBeReadIsNotSavedOverAndTheJobSaysSo()
+        Jpeg(Path.Combine(Temp, "a.jpg"), 400, 560)
+        Dim bozuk = Path.Combine(Temp, "b.jpg")
+        File.WriteAllBytes(bozuk, {1, 2, 3})
+        Dim f As New frmResimler
+        Dim goruldu = Boyutlandir(f, f.RadioButton36, "50", Temp)
+        Assert.Equal({1, 2, 3}, File.ReadAllBytes(bozuk))
+        Assert.Equal("1", f.Label1.Text)
+        Assert.StartsWith(bozuk & ":", goruldu.Single())
+        f.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub AQualityOutside0To100Gives10()
         Dim sonuc As New List(Of Byte())
         For Each kalite In {"10", "150", "100"}
