@@ -18,6 +18,8 @@ Partial Friend Class Form1
 '==================================================
 
 	Dim CallBack As FN_SK_DV_CONTFEED_CALLBACK = AddressOf ContFeed_Callback
+	' Held by Cancel and by the worker's close, so a cancel never reaches a handle being closed.
+	Dim DeviceLock As New Object
 
 	' Print-eject call-back, once per sheet: print the sample's string, neither stop nor reject.
 	Private Sub ContFeed_Callback(ByVal iSheetNumber As Integer, ByRef pPrintEject As SK_DV_REQ_PRINT_EJECT, ByVal lpParameter As Integer)
@@ -68,9 +70,11 @@ Partial Friend Class Form1
 	''' </summary>
 	Private Sub Command_Cancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command_Cancel.Click
 
-		If hSkDevice Then
-			SkDv_ReqContFeed_Cancel(hSkDevice)
-		End If
+		SyncLock DeviceLock
+			If hSkDevice Then
+				SkDv_ReqContFeed_Cancel(hSkDevice)
+			End If
+		End SyncLock
 
 	End Sub
 	'////////////////////////////////////////////////
@@ -317,11 +321,13 @@ ErrorExit:
 		'--------------------------------------------
 		' Stop ContFeed.
 		'--------------------------------------------
-		If hSkDevice Then
-			' Close handle & Finalize DV.
-			SkDv_Close(hSkDevice)
-			hSkDevice = 0
-		End If
+		SyncLock DeviceLock
+			If hSkDevice Then
+				' Close handle & Finalize DV.
+				SkDv_Close(hSkDevice)
+				hSkDevice = 0
+			End If
+		End SyncLock
 
 		' A negative value is what ProgressChanged takes as the end of the run. The handle is
 		' already cleared, so Cancel and closing see no open device.

@@ -76,5 +76,7 @@ Public Class Form1ContFeedTests
         Assert.Equal({"SkDv_OpenSingle:Status:0x20210002"}, Boxes)
         Assert.Equal("Status:0x20210002", f.Label_Status.Text)
         Assert.Equal(0, Module1.hSkDevice)
+        Assert.True(f.Command_RunContFeed.Enabled)
+        Assert.False(f.Command_Cancel.Enabled)
     End Sub
 End Class
