@@ -301,7 +301,7 @@ Partial Class Ayarlar
                 ' matching item, and SelectedIndex stays -1 when no item matches, so -1 means the
                 ' name is still free.
                 ListBox1.SelectedIndex = -1
-                ListBox1.Text = DAdi(F, d)
+                ListBox1.Text = IngilizceyeCevir(DAdi(F, d))
                 Dim tekrar As Integer
                 If ListBox1.SelectedIndex = -1 Then
                     verikelimesi = DAdi(F, d)
@@ -321,7 +321,7 @@ Partial Class Ayarlar
                             Exit Do
                         Else
                             tekrar = tekrar + 1
-                            verikelimesi = DAdi(F, d) & tekrar.ToString
+                            verikelimesi = IngilizceyeCevir(DAdi(F, d) & tekrar.ToString)
                         End If
                     Loop
                 End If
@@ -345,12 +345,16 @@ devam9:
         Next F
 
         Dim resimno As Integer = 0
+        ' resimsayisi counts the pictures of all forms, so the last one of them is known.
+        Dim resimsayisi As Integer = 0
+        For F = 1 To ToplamFmtSayaci
+            resimsayisi = resimsayisi + ParcaSayac(F) - 1
+        Next F
         For F = 1 To ToplamFmtSayaci
             For d = 1 To ParcaSayac(F) - 1
                 ' The comma that joins the data columns to the picture columns is added once,
-                ' before the first picture of the first form. It is added only when that form has
-                ' at least one part.
-                If F = 1 And d = 1 Then
+                ' before the first picture, whichever form has it.
+                If resimno = 0 Then
                     SQLKomut = SQLKomut & ", "
                     InsertKomutu = InsertKomutu & ", "
                     degerler = degerler & ", "
@@ -358,7 +362,7 @@ devam9:
                 resimno = resimno + 1
                 verikelimesi = "resim" & resimno.ToString
                 Dim bunekadar As String = ""
-                If F = ToplamFmtSayaci And d = ParcaSayac(F) - 1 Then GoTo devam
+                If resimno = resimsayisi Then GoTo devam
                 bunekadar = ", "
 devam:
                 SQLKomut = SQLKomut & verikelimesi & "  varbinary(max)" & bunekadar
@@ -409,6 +413,9 @@ devam:
                     MessageBox.Show("tablo yaratılamadı")
                 End Try
             End If
+        Catch ex As Exception
+            ' Any other failure, e.g. no open connection yet, is only shown.
+            MessageBox.Show("Bağlantı kurulamadı " & ex.Message)
         End Try
     End Sub
     ''' <summary>
@@ -429,7 +436,7 @@ devam:
             For d = 1 To SonSutun
                 verikelimesi = ""
                 ListBox1.SelectedIndex = -1
-                ListBox1.Text = DAdi(F, d)
+                ListBox1.Text = IngilizceyeCevir(DAdi(F, d))
                 Dim tekrar As Integer
                 If ListBox1.SelectedIndex = -1 Then
                     verikelimesi = DAdi(F, d)
@@ -447,7 +454,7 @@ devam:
                             Exit Do
                         Else
                             tekrar = tekrar + 1
-                            verikelimesi = DAdi(F, d) & tekrar.ToString
+                            verikelimesi = IngilizceyeCevir(DAdi(F, d) & tekrar.ToString)
                         End If
                     Loop
                 End If
@@ -462,9 +469,13 @@ devam9:
             Next
         Next F
         Dim resimno As Integer = 0
+        Dim resimsayisi As Integer = 0
+        For F = 1 To ToplamFmtSayaci
+            resimsayisi = resimsayisi + ParcaSayac(F) - 1
+        Next F
         For F = 1 To ToplamFmtSayaci
             For d = 1 To ParcaSayac(F) - 1
-                If F = 1 And d = 1 Then
+                If resimno = 0 Then
                     InsertKomutu = InsertKomutu & ", "
                     degerler = degerler & ", "
                 End If
@@ -472,7 +483,7 @@ devam9:
                 resimno = resimno + 1
                 verikelimesi = "resim" & resimno.ToString
                 Dim bunekadar As String = ""
-                If F = ToplamFmtSayaci And d = ParcaSayac(F) - 1 Then GoTo devam
+                If resimno = resimsayisi Then GoTo devam
                 bunekadar = ", "
 devam:
                 InsertKomutu = InsertKomutu & verikelimesi & bunekadar
@@ -521,6 +532,7 @@ devam:
         Combo5ten = True
         ComboBox5.Items.Clear()
         Try
+            SQLBaglantisiY.Close()
             SQLBaglantisiY = New SqlClient.SqlConnection(connectionstring)
             SQLBaglantisiY.Open()
 

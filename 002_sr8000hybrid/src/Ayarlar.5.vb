@@ -144,17 +144,17 @@ Partial Friend Class Ayarlar
         ";database=" & ComboBox5.Text
         ' The connection is always rebuilt, because the database name is part of the connection
         ' string. An open one is closed first.
-        If SQLBaglantisiY.State <> System.Data.ConnectionState.Open Then
-            SQLBaglantisiY = New SqlClient.SqlConnection(StrConn)
-            SQLBaglantisiY.Open()
-        Else
-            SQLBaglantisiY.Close()
-            SQLBaglantisiY = New SqlClient.SqlConnection(StrConn)
-            SQLBaglantisiY.Open()
-        End If
-        '-----------------------------------------------
-        ComboBox6.Items.Clear()
         Try
+            If SQLBaglantisiY.State <> System.Data.ConnectionState.Open Then
+                SQLBaglantisiY = New SqlClient.SqlConnection(StrConn)
+                SQLBaglantisiY.Open()
+            Else
+                SQLBaglantisiY.Close()
+                SQLBaglantisiY = New SqlClient.SqlConnection(StrConn)
+                SQLBaglantisiY.Open()
+            End If
+            '-----------------------------------------------
+            ComboBox6.Items.Clear()
             Using cmd As New SqlClient.SqlCommand("SELECT * from INFORMATION_SCHEMA.TABLES", SQLBaglantisiY)
                 Using dr As IDataReader = cmd.ExecuteReader
                     While dr.Read()
@@ -201,6 +201,7 @@ Partial Friend Class Ayarlar
         Try
             ComboBox11.Items.Clear()
             ComboBox10.Items.Clear()
+            If OracleBaglantisi IsNot Nothing Then OracleBaglantisi.Close()
             OracleBaglantisi = New Oracle.DataAccess.Client.OracleConnection(OracleBaglantidizesi)
             OracleBaglantisi.Open()
             Dim dr As Oracle.DataAccess.Client.OracleDataReader
@@ -213,6 +214,8 @@ Partial Friend Class Ayarlar
                 ComboBox11.Items.Add(dr.GetString(0))
                 ComboBox10.Items.Add(dr.GetString(0))
             End While
+            dr.Dispose()
+            cmd.Dispose()
             ComboBox10.Visible = True
             ComboBox9.Visible = True
             Label64.Visible = True
@@ -278,7 +281,7 @@ Partial Friend Class Ayarlar
                 ' ListBox1 holds the column names already used. Setting Text selects a matching
                 ' item, so SelectedIndex -1 means the name is still free.
                 ListBox1.SelectedIndex = -1
-                ListBox1.Text = DAdi(omr_satir, omr_sutun)
+                ListBox1.Text = IngilizceyeCevir(DAdi(omr_satir, omr_sutun))
                 If ListBox1.SelectedIndex = -1 Then
                     MyKarakter = DAdi(omr_satir, omr_sutun)
                     MyKarakter = IngilizceyeCevir(MyKarakter)
@@ -297,7 +300,7 @@ Partial Friend Class Ayarlar
                             Exit Do
                         End If
                         j += 1
-                        MyKarakter = DAdi(omr_satir, omr_sutun) & j.ToString
+                        MyKarakter = IngilizceyeCevir(DAdi(omr_satir, omr_sutun) & j.ToString)
                     Loop
                 End If
 
@@ -320,11 +323,16 @@ PP22:
 
         '----------------FOTO YAT
         j = 0
+        ' resimsayisi counts the image parts of all forms, so the last one of them is known.
+        Dim resimsayisi As Integer = 0
+        For omr_satir = 1 To ToplamFmtSayaci
+            resimsayisi = resimsayisi + ParcaSayac(omr_satir) - 1
+        Next
         For omr_satir = 1 To ToplamFmtSayaci
             For omr_sutun = 1 To ParcaSayac(omr_satir) - 1
-                ' A comma after the field columns is added only when the first form has at least
-                ' one image part.
-                If omr_satir = 1 And omr_sutun = 1 Then
+                ' A comma after the field columns is added once, before the first image part,
+                ' whichever form has it.
+                If j = 0 Then
                     kk = kk & ", "
                     InsertKomutu = InsertKomutu & ", "
                     kk2 = kk2 & ", "
@@ -336,7 +344,7 @@ PP22:
 
                 aa = ""
 
-                If omr_satir = ToplamFmtSayaci And omr_sutun = ParcaSayac(omr_satir) - 1 Then GoTo PP23
+                If j = resimsayisi Then GoTo PP23
 
                 aa = ", "
 PP23:
@@ -384,6 +392,9 @@ PP23:
                     MessageBox.Show("tablo yaratılamadı")
                 End Try
             End If
+        Catch ex As Exception
+            ' Any other failure, e.g. no open connection yet, is only shown.
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

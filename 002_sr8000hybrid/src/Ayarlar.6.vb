@@ -13,8 +13,9 @@ Partial Friend Class Ayarlar
 
 
     ''' <summary>
-    ''' One handler serves all three boxes, and an empty box counts as 0. The flag makes nested
-    ''' TextChanged events return early while this one runs.
+    ''' One handler serves all three boxes. Val reads each box, as the settings file is read, so an
+    ''' empty box or a letter counts as 0. The flag makes nested TextChanged events return early
+    ''' while this one runs.
     ''' </summary>
     Private Sub TextBox64_TextChanged(sender As Object, e As EventArgs) Handles TextBox64.TextChanged, TextBox65.TextChanged, TextBox66.TextChanged
         If _colorPickedFromImage = True Then Exit Sub
@@ -23,17 +24,17 @@ Partial Friend Class Ayarlar
         If TextBox64.Text = "" Then
             ArkaKirmizi(HangiRenk) = 0
         Else
-            ArkaKirmizi(HangiRenk) = TextBox64.Text
+            ArkaKirmizi(HangiRenk) = Val(TextBox64.Text)
         End If
         If TextBox65.Text = "" Then
             ArkaYesil(HangiRenk) = 0
         Else
-            ArkaYesil(HangiRenk) = TextBox65.Text
+            ArkaYesil(HangiRenk) = Val(TextBox65.Text)
         End If
         If TextBox66.Text = "" Then
             ArkaMavi(HangiRenk) = 0
         Else
-            ArkaMavi(HangiRenk) = TextBox66.Text
+            ArkaMavi(HangiRenk) = Val(TextBox66.Text)
         End If
         ' RGB packs red into the low byte, e.g. RGB(255, 0, 0) = 255, which FromOle reads back as
         ' red.

@@ -29,6 +29,7 @@ Public Class frmBaglan
         Combo5ten = True
         ComboBox5.Items.Clear()
         Try
+            SQLBaglantisiY.Close()
             SQLBaglantisiY = New SqlConnection(baglantimetni)
 
             SQLBaglantisiY.Open()
@@ -92,16 +93,16 @@ Public Class frmBaglan
         Cursor.Current = Cursors.WaitCursor
         baglantimetni = "server=" & SQLServerAdi & ";uid=" & SQLUserName & ";pwd=" & SQLPassword & ";database=" & ComboBox5.Text
         ' This assumes SQLBaglantisiY was already created by Button12_Click.
-        If SQLBaglantisiY.State <> ConnectionState.Open Then
-            SQLBaglantisiY = New SqlConnection(baglantimetni)
-            SQLBaglantisiY.Open()
-        Else
-            SQLBaglantisiY.Close()
-            SQLBaglantisiY = New SqlConnection(baglantimetni)
-            SQLBaglantisiY.Open()
-        End If
-        ComboBox6.Items.Clear()
         Try
+            If SQLBaglantisiY.State <> ConnectionState.Open Then
+                SQLBaglantisiY = New SqlConnection(baglantimetni)
+                SQLBaglantisiY.Open()
+            Else
+                SQLBaglantisiY.Close()
+                SQLBaglantisiY = New SqlConnection(baglantimetni)
+                SQLBaglantisiY.Open()
+            End If
+            ComboBox6.Items.Clear()
 
 
             Using cmdo As New SqlCommand("SELECT * from INFORMATION_SCHEMA.TABLES", SQLBaglantisiY)

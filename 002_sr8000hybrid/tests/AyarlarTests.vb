@@ -191,6 +191,18 @@ Public Class AyarlarTests
         Assert.Equal(4, Module1.OnRenkID(1))
     End Sub
 
+    ' A letter typed into a colour box counts as 0, and the boxes go on taking edits.
+    <Fact>
+    Public Sub AColourBoxWithALetterCountsAsZero()
+        Hazirla()
+        Dim f = Ac()
+        f.TabControl1.SelectedIndex = 5
+        f.TextBox64.Text = "a"
+        f.TextBox65.Text = "120"
+        f.TextBox66.Text = "7"
+        Assert.Equal(Color.FromArgb(0, 120, 7).ToArgb(), f.Picture2.BackColor.ToArgb())
+    End Sub
+
     <Fact>
     Public Sub ServerCheckFallsBackToTheCodesOwnEntry()
         Hazirla()

@@ -91,6 +91,33 @@ Public Class OracleJobsTests
         Assert.Equal(0, Ora("Select * from Sonuc"))
     End Sub
 
+    ' Three forms: the first repeats a name with Turkish letters, only the second has pictures.
+    ' The table takes a row bound as a Read binds it.
+    <Fact>
+    Public Sub Button15NamesRepeatedFieldsApartAndListsTheSecondFormsPicturesAfterTheFields()
+        Dim fmt = Path.Combine(Klasor, "uclu.fmt")
+        Dim alan = ";;;;1;1;1;1;5;4;15;1;1;0123456789;5;0;1;;;;;0;"
+        File.WriteAllLines(fmt, {"FMT;0;10", "Öğrenci No" & alan, "Öğrenci No" & alan, "Öğrenci No" & alan, "FMT;2;10", "Ad" & alan, "FMT;0;10", "Soyad" & alan})
+        Dim f = Baglan()
+        Yanitla("Open=" & fmt, "OK=Siniflar")
+        f.Button15.PerformClick()
+        Assert.Equal({"Ogrenci_No VARCHAR2", "Ogrenci_No1 VARCHAR2", "Ogrenci_No2 VARCHAR2", "Ad VARCHAR2", "Soyad VARCHAR2", "resim1 BLOB", "resim2 BLOB"}, Sutunlar("Siniflar"))
+        Ora(Module1.InsertKomutu, "1", "2", "3", "Ali", "Can", New Byte() {1}, New Byte() {2})
+        Assert.Equal(1, Ora("Select * from Siniflar"))
+        Module1.OracleKullan = False
+    End Sub
+
+    ' The table-create button before any connection.
+    <Fact>
+    Public Sub Button15WithoutAConnectionShowsTheMessage()
+        Dim f = AyarlarAc(4)
+        Module1.OracleBaglantisi = Nothing
+        Dim goruldu = Yanitla("Open=" & Ornek, "OK=Sonuç")
+        f.Button15.PerformClick()
+        Assert.Single(goruldu)
+        Module1.OracleKullan = False
+    End Sub
+
     <Fact>
     Public Sub Button14ShowsAtMost100RowsWithPictures()
         Ora("CREATE TABLE Liste(NO VARCHAR2(5), AD VARCHAR2(10), resim1 blob)")

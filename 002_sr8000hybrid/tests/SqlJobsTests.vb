@@ -5,10 +5,11 @@ Imports sr8000hybrid.My
 ' The SQL jobs (issue 4) against the SQL server stand-in, which the tests start on a free port.
 <Collection("Program")>
 Public Class SqlJobsTests
-    Private Shared ReadOnly Sunucu As String
+    Private Shared ReadOnly Sunucu As String, VeriKlasoru As String
 
     Shared Sub New()
         Dim klasor = Path.Combine(Path.GetTempPath(), "sqljobs" & Guid.NewGuid().ToString("N"))
+        VeriKlasoru = klasor
         Directory.CreateDirectory(klasor)
         File.WriteAllBytes(Path.Combine(klasor, "Okuma.db"), {})
         Dim port = BosPort()
@@ -103,6 +104,23 @@ Public Class SqlJobsTests
         Assert.Contains("Ogrenci", f.ComboBox6.Items.Cast(Of String)())
     End Sub
 
+    ' The user picks a listed database that the login cannot open: both windows say so.
+    <Fact>
+    Public Sub ComboBox5WithADatabaseTheLoginCannotOpenSaysBaglantiKurulamadiInBothWindows()
+        Dim gecici = Path.Combine(VeriKlasoru, "Gecici.db")
+        File.WriteAllBytes(gecici, {})
+        Dim f = Baglan()
+        Dim b = MyProject.Forms.frmBaglan
+        b.Show()
+        b.Button12.PerformClick()
+        File.Delete(gecici)
+        Dim goruldu = Yanitla("OK", "OK")
+        f.ComboBox5.SelectedItem = "Gecici"
+        b.ComboBox5.SelectedItem = "Gecici"
+        Assert.Equal({":Bağlantı kurulamadı", ":Bağlantı kurulamadı"}, goruldu.ToArray())
+        b.Close()
+    End Sub
+
     <Fact>
     Public Sub ComboBox7ListsTheColumnsOfTheValidationTable()
         Sql("master", "CREATE TABLE Dogrula(Kod CHAR(5), Aciklama CHAR(20))")
@@ -127,6 +145,39 @@ Public Class SqlJobsTests
         f.Button10.PerformClick()
         Assert.EndsWith("Bu tablo silinip tekrar yaratılsın mı?", goruldu.Single())
         Assert.Equal({"Ogrenci_No", "Ad", "resim1", "OkumaZamani"}, Sutunlar("Sonuc"))
+    End Sub
+
+    ' Three forms: the first repeats a name with Turkish letters, only the second has pictures.
+    ' The table takes a row bound as a Read binds it, and Tablo Seç builds the same INSERT.
+    <Fact>
+    Public Sub Button10NamesRepeatedFieldsApartAndListsTheSecondFormsPicturesAfterTheFields()
+        Dim fmt = Path.Combine(Path.GetTempPath(), "sqljobs" & Guid.NewGuid().ToString("N") & ".fmt")
+        Dim alan = ";;;;1;1;1;1;5;4;15;1;1;0123456789;5;0;1;;;;;0;"
+        File.WriteAllLines(fmt, {"FMT;0;10", "Öğrenci No" & alan, "Öğrenci No" & alan, "Öğrenci No" & alan, "FMT;2;10", "Ad" & alan, "FMT;0;10", "Soyad" & alan})
+        Dim f = Baglan()
+        f.RadioButton44.Checked = False
+        f.CheckBox17.Checked = False
+        Yanitla("Open=" & fmt, "OK=Siniflar")
+        f.Button10.PerformClick()
+        Assert.Equal({"Ogrenci_No", "Ogrenci_No1", "Ogrenci_No2", "Ad", "Soyad", "resim1", "resim2"}, Sutunlar("Siniflar"))
+        Dim komut = Module1.InsertKomutu
+        f.ComboBox6.Text = "Siniflar"
+        Yanitla("Open=" & fmt)
+        f.Button11.PerformClick()
+        Assert.Equal(komut, Module1.InsertKomutu)
+        Sql("master", komut, "1", "2", "3", "Ali", "Can", New Byte() {1}, New Byte() {2})
+        f.CheckBox16.Checked = False
+    End Sub
+
+    ' The table-create button before any connection.
+    <Fact>
+    Public Sub Button10WithoutAConnectionShowsTheMessage()
+        Dim f = AyarlarAc(3)
+        Module1.SQLBaglantisiY = New SqlConnection()
+        Dim goruldu = Yanitla("Open=" & Format, "OK=Sonuç")
+        f.Button10.PerformClick()
+        Assert.Single(goruldu)
+        f.CheckBox16.Checked = False
     End Sub
 
     <Fact>
