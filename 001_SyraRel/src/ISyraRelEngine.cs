@@ -17,7 +17,7 @@ namespace SyraRel
         Int32 SetActiveScanRectangle(Int32 Left, Int32 Top, Int32 Right, Int32 Bottom);
         Int32 SetReadInputTypes(Int32 Flags);
         Int32 SetReadInputDirections(Int32 Flags);
-        Int32 ReadImageFile(String FilePath, Int32 PageIngex);
+        Int32 ReadImageFile(String FilePath, Int32 PageIndex);
         Int32 ReadBitmapHandle(IntPtr hBitmap);
         Int32 ReadBitmap(Bitmap bitmap);
         Int32 GetResultsCount();

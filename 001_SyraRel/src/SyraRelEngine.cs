@@ -225,10 +225,10 @@ namespace SyraRel
         [Category("Options")]
         [ComVisible(true)]
         [Description("Reads image or pdf file located at specified path")]
-        public Int32 ReadImageFile(String FilePath, Int32 PageIngex)
+        public Int32 ReadImageFile(String FilePath, Int32 PageIndex)
         {
             Int32 nRetValue = 0;
-            nRetValue = SyraRelLoader.GARRALIAReadImageFileW(m_hDllInstance, m_hEngine, FilePath, PageIngex);
+            nRetValue = SyraRelLoader.GARRALIAReadImageFileW(m_hDllInstance, m_hEngine, FilePath, PageIndex);
 
             return nRetValue;
         }
@@ -1219,10 +1219,10 @@ namespace SyraRel
         /// </summary>
         private static class SyraRelDll
         {
-            ///librayName: LPCWSTR->WCHAR*
+            ///libraryName: LPCWSTR->WCHAR*
             [DllImport("kernel32", CharSet = CharSet.Unicode, SetLastError = true, EntryPoint = "LoadLibraryW")]
             private static extern System.IntPtr LoadLibraryW(
-                [MarshalAsAttribute(UnmanagedType.LPWStr)] string librayName);
+                [MarshalAsAttribute(UnmanagedType.LPWStr)] string libraryName);
 
             /// Return Type: DWORD->unsigned int
             [DllImport("kernel32", CharSet = CharSet.Unicode, SetLastError = true, EntryPoint = "GetLastError")]
