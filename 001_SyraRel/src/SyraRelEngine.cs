@@ -191,10 +191,7 @@ namespace SyraRel
         [Description("Set active scan rectangle area withing the image")]
         public Int32 SetActiveScanRectangle(Int32 Left, Int32 Top, Int32 Right, Int32 Bottom)
         {
-            Int32 nRetValue = 0;
-            nRetValue = SyraRelLoader.GARRALIASetActiveScanRect(m_hDllInstance, m_hEngine, Left, Top, Right, Bottom);
-
-            return nRetValue;
+            return SyraRelLoader.GARRALIASetActiveScanRect(m_hDllInstance, m_hEngine, Left, Top, Right, Bottom);
         }
 
         [Browsable(true)]
@@ -203,10 +200,7 @@ namespace SyraRel
         [Description("Specify one or more barcode types the Engine will look on the images")]
         public Int32 SetReadInputTypes(Int32 Flags)
         {
-            Int32 nRetValue = 0;
-            nRetValue = SyraRelLoader.GARRALIASetReadInputTypes(m_hDllInstance, m_hEngine, Flags);
-
-            return nRetValue;
+            return SyraRelLoader.GARRALIASetReadInputTypes(m_hDllInstance, m_hEngine, Flags);
         }
 
         [Browsable(true)]
@@ -215,10 +209,7 @@ namespace SyraRel
         [Description("Set barcode read direction flags")]
         public Int32 SetReadInputDirections(Int32 Flags)
         {
-            Int32 nRetValue = 0;
-            nRetValue = SyraRelLoader.GARRALIASetReadInputDirections(m_hDllInstance, m_hEngine, Flags);
-
-            return nRetValue;
+            return SyraRelLoader.GARRALIASetReadInputDirections(m_hDllInstance, m_hEngine, Flags);
         }
 
         [Browsable(true)]
@@ -227,10 +218,7 @@ namespace SyraRel
         [Description("Reads image or pdf file located at specified path")]
         public Int32 ReadImageFile(String FilePath, Int32 PageIndex)
         {
-            Int32 nRetValue = 0;
-            nRetValue = SyraRelLoader.GARRALIAReadImageFileW(m_hDllInstance, m_hEngine, FilePath, PageIndex);
-
-            return nRetValue;
+            return SyraRelLoader.GARRALIAReadImageFileW(m_hDllInstance, m_hEngine, FilePath, PageIndex);
         }
 
         /// <summary>
@@ -243,10 +231,7 @@ namespace SyraRel
         [Description("Get recognized barcode reading direction flag, for ex. Left-to-Right")]
         public Int32 ReadBitmapHandle(IntPtr hBitmap)
         {
-            Int32 nRetValue = 0;
-            nRetValue = SyraRelLoader.GARRALIAReadBitmapHandle(m_hDllInstance, m_hEngine, hBitmap);
-
-            return nRetValue;
+            return SyraRelLoader.GARRALIAReadBitmapHandle(m_hDllInstance, m_hEngine, hBitmap);
         }
 
         /// <summary>
@@ -287,10 +272,7 @@ namespace SyraRel
         [Description("Get count of successfully recognized barcodes in the previous call to one of GARRALIAReadXXX() functions")]
         public Int32 GetResultsCount()
         {
-            Int32 nRetValue = 0;
-            nRetValue = SyraRelLoader.GARRALIAGetResultsCount(m_hDllInstance, m_hEngine);
-
-            return nRetValue;
+            return SyraRelLoader.GARRALIAGetResultsCount(m_hDllInstance, m_hEngine);
         }
 
         [Browsable(true)]
@@ -319,12 +301,8 @@ namespace SyraRel
         [Description("Get recognized barcode type flag")]
         public Int32 GetResultType(Int32 iPos)
         {
-            // The initial value is overwritten. A missing export gives 0, which equals
-            // SYRARELTYPE_UNKNOWN.
-            Int32 nRetValue = SYRARELTYPE_UNKNOWN;
-            nRetValue = SyraRelLoader.GARRALIAGetResultType(m_hDllInstance, m_hEngine, iPos);
-
-            return nRetValue;
+            // A missing export gives 0, which equals SYRARELTYPE_UNKNOWN.
+            return SyraRelLoader.GARRALIAGetResultType(m_hDllInstance, m_hEngine, iPos);
         }
 
         [Browsable(true)]
@@ -354,10 +332,7 @@ namespace SyraRel
         [Description("Get recognized barcode left boundary on the image in pixels")]
         public Int32 GetResultPositionLeft(Int32 iPos)
         {
-            Int32 nRetValue = 0;
-            nRetValue = SyraRelLoader.GARRALIAGetResultPositionLeft(m_hDllInstance, m_hEngine, iPos);
-
-            return nRetValue;
+            return SyraRelLoader.GARRALIAGetResultPositionLeft(m_hDllInstance, m_hEngine, iPos);
         }
 
         [Browsable(true)]
@@ -366,10 +341,7 @@ namespace SyraRel
         [Description("Get recognized barcode top boundary on the image in pixels")]
         public Int32 GetResultPositionTop(Int32 iPos)
         {
-            Int32 nRetValue = 0;
-            nRetValue = SyraRelLoader.GARRALIAGetResultPositionTop(m_hDllInstance, m_hEngine, iPos);
-
-            return nRetValue;
+            return SyraRelLoader.GARRALIAGetResultPositionTop(m_hDllInstance, m_hEngine, iPos);
         }
 
         [Browsable(true)]
@@ -378,10 +350,7 @@ namespace SyraRel
         [Description("Get recognized barcode right boundary on the image in pixels")]
         public Int32 GetResultPositionRight(Int32 iPos)
         {
-            Int32 nRetValue = 0;
-            nRetValue = SyraRelLoader.GARRALIAGetResultPositionRight(m_hDllInstance, m_hEngine, iPos);
-
-            return nRetValue;
+            return SyraRelLoader.GARRALIAGetResultPositionRight(m_hDllInstance, m_hEngine, iPos);
         }
 
         [Browsable(true)]
@@ -390,10 +359,7 @@ namespace SyraRel
         [Description("Get recognized barcode bottom boundary on the image in pixels")]
         public Int32 GetResultPositionBottom(Int32 iPos)
         {
-            Int32 nRetValue = 0;
-            nRetValue = SyraRelLoader.GARRALIAGetResultPositionBottom(m_hDllInstance, m_hEngine, iPos);
-
-            return nRetValue;
+            return SyraRelLoader.GARRALIAGetResultPositionBottom(m_hDllInstance, m_hEngine, iPos);
         }
 
         [Browsable(true)]
@@ -402,12 +368,8 @@ namespace SyraRel
         [Description("Get recognized barcode reading direction flag, for ex. Left-to-Right")]
         public Int32 GetResultDirection(Int32 iPos)
         {
-            // The initial value is overwritten. A missing export gives 0, which is none of the
-            // direction flags.
-            Int32 nRetValue = SDTREADDIRECTION_LTR;
-            nRetValue = SyraRelLoader.GARRALIAGetResultReadDirection(m_hDllInstance, m_hEngine, iPos);
-
-            return nRetValue;
+            // A missing export gives 0, which is none of the direction flags.
+            return SyraRelLoader.GARRALIAGetResultReadDirection(m_hDllInstance, m_hEngine, iPos);
         }
 
         [Browsable(true)]
