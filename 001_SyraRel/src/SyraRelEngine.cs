@@ -285,7 +285,7 @@ namespace SyraRel
             IntPtr ptrText = SyraRelLoader.GARRALIAGetResultValueW(m_hDllInstance, m_hEngine, iPos);
             try
             {
-                output = Marshal.PtrToStringUni((ptrText));
+                output = Marshal.PtrToStringUni(ptrText);
             }
             catch (Exception)
             {
@@ -316,7 +316,7 @@ namespace SyraRel
 
             try
             {
-                output = Marshal.PtrToStringUni((ptrText));
+                output = Marshal.PtrToStringUni(ptrText);
             }
             catch (Exception)
             {
@@ -495,7 +495,7 @@ namespace SyraRel
             IntPtr ptrText = SyraRelLoader.GARRALIAPdfGetFilePageTextW(m_hDllInstance, m_hPdfFileReader, file, page);
             try
             {
-                output = Marshal.PtrToStringUni((ptrText));
+                output = Marshal.PtrToStringUni(ptrText);
             }
             catch (Exception)
             {
