@@ -1354,7 +1354,6 @@ namespace SyraRel
                 if ((assemblyVersion != null && fileVersion != null && assemblyVersion.CompareTo(fileVersion) > 0) ||
                     !FileMatchesContent(dllFilePath, btDllContent))
                 {
-                    /// Copy first...
                     Mutex copyMutex = null;
                     // The named mutex "syrarel.dll" keeps processes that share this folder from
                     // writing the file at the same time. If it exists, this waits on it. Otherwise
@@ -1379,7 +1378,7 @@ namespace SyraRel
                     {
                         Directory.CreateDirectory(folderPath);
                         // Write failures are swallowed, for example when the file is locked
-                        // because another process has it loaded. The content check at 1292 decides
+                        // because another process has it loaded. The content check below decides
                         // whether anything is loaded.
                         File.WriteAllBytes(dllFilePath, btDllContent);
                     }
