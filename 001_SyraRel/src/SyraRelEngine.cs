@@ -387,12 +387,9 @@ namespace SyraRel
                 try
                 {
                     output = new Byte[size];
-                    if (output != null)
-                    {
-                        // A zero pointer with a positive size makes Marshal.Copy throw, and the
-                        // catch turns that into null.
-                        Marshal.Copy(ptr, output, 0, size);
-                    }
+                    // A zero pointer with a positive size makes Marshal.Copy throw, and the
+                    // catch turns that into null.
+                    Marshal.Copy(ptr, output, 0, size);
                 }
                 catch (Exception)
                 {
