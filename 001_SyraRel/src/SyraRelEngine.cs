@@ -1231,9 +1231,7 @@ namespace SyraRel
                 if (assembly != null)
                 {
                     string libraryKeyFile = "";
-                    string assemblyLocation = "";
-                    string sharedFolderPath = "";
-                    assemblyLocation = assembly.Location;
+                    string assemblyLocation = assembly.Location;
                     // Keeps only the directory of the assembly, without a trailing backslash, e.g.
                     // "C:\App\Lib.dll" becomes "C:\App". Location must contain a backslash.
                     // Otherwise LastIndexOf gives -1 and Substring throws here, outside the try
@@ -1242,7 +1240,7 @@ namespace SyraRel
 
                     // Shared fallback location under the machine-wide application data folder,
                     // e.g. "C:\ProgramData\RenmeLor".
-                    sharedFolderPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData)
+                    string sharedFolderPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData)
                     + "\\RenmeLor";
 
                     if (output.ToInt64() == 0)
