@@ -1,10 +1,4 @@
 Option Strict Off
-Imports SkDvSr11000Api
-Imports SkDvSr11000Prm
-Imports SkDvSrBaseApi
-Imports SkDvSrSeriesPrm
-Imports SkDvSrOptionApi
-Imports SkDvSr3500ImgApi
 
 
 Partial Friend Class Form1
