@@ -37,14 +37,9 @@ Partial Friend Class Form1
 	''' Closing is refused while hSkDevice is nonzero, that is while a run holds the device.
 	''' </summary>
 	Private Sub Form1_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-		Dim Cancel As Boolean = eventArgs.Cancel
-		Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-
 		If hSkDevice Then
-			Cancel = True
+			eventArgs.Cancel = True
 		End If
-
-		eventArgs.Cancel = Cancel
 	End Sub
 	Private Sub Command_RunContFeed_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command_RunContFeed.Click
 
@@ -286,14 +281,10 @@ ErrorExit:
 	''' </summary>
 	Private Sub BackgroundWorker_ContFeedData_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles BackgroundWorker_ContFeedData.ProgressChanged
 
-		Dim Report As String
-
-		Report = CStr(e.UserState)
-
 		If (0 <= e.ProgressPercentage) Then
 			' Str puts a leading space before a positive number, e.g. " 5".
 			Label_FeedCount.Text = Str(e.ProgressPercentage)
-			Label_Status.Text = Report
+			Label_Status.Text = CStr(e.UserState)
 
 		Else ' Cancel or Error.
 			Command_Cancel.Enabled = False
