@@ -20,7 +20,7 @@ Partial Friend Class Form1
 		pPrintEject.iStop = 0
 		pPrintEject.iPrint = 1
 		pPrintEject.iReject = 0
-		pPrintEject.szString = "ABCDEFG".PadRight(42, Chr(0)).ToCharArray()
+		pPrintEject.szString = "ABCDEFG".PadRight(SKDV_PRINT_BUFFER_SIZE, Chr(0)).ToCharArray()
 	End Sub
 
 	''' <summary>
@@ -153,12 +153,12 @@ Partial Friend Class Form1
 		' ImageConf setting
 		'
 		For face = 0 To 1
-			ImgConf.Face(face).iEnable = 1 'Face(0)=Front / Face(1)=Back
-			ImgConf.Face(face).iColorType = 1 '0=Color image / 1=Gray scale image / 2=Binary image
-			ImgConf.Face(face).iEncoder = 2 '0=Uncompressed / 1=MH(CCITT 3 Run Length Coding) / 2=Jpeg
+			ImgConf.Face(face).iEnable = SKDV_ENABLE 'Face(0)=Front / Face(1)=Back
+			ImgConf.Face(face).iColorType = SKIM_IMAGE_GRAY '0=Color image / 1=Gray scale image / 2=Binary image
+			ImgConf.Face(face).iEncoder = SKIM_ENCODE_JPEG '0=Uncompressed / 1=MH(CCITT 3 Run Length Coding) / 2=Jpeg
 			ImgConf.Face(face).iParam = 85 'If Pixel Format is JPEG, Compression rate of variable. ( lower better / higher worse )
-			ImgConf.Face(face).iRotate = 0
-			ImgConf.Face(face).iResoMode = 1
+			ImgConf.Face(face).iRotate = SKIM_IMAGE_ROTATE_0
+			ImgConf.Face(face).iResoMode = SKDV_RESO_MODE_300DPI
 			ImgConf.Face(face).iResolution = 300
 		Next
 		'
@@ -207,7 +207,7 @@ Partial Friend Class Form1
 			szMsg = "SkDv_GetPrinterConf"
 			GoTo ErrorExit
 		End If
-		PrnConf.iEnable = 1
+		PrnConf.iEnable = SKDV_ENABLE
 		iRet = SkDv_SetPrinterConf(hSkDevice, PrnConf)
 		If iRet <> 0 Then
 			szMsg = "SkDv_SetPrinterConf"
@@ -511,16 +511,16 @@ ErrorExit:
 					Else
 						Select Case ContFeedResult.iResult
 
-							Case 0
+							Case SKDV_CFR_NORMAL
 								szMsg = "Success"
 
-							Case 1
+							Case SKDV_CFR_ERROR
 								szMsg = "Error"
 
-							Case 2
+							Case SKDV_CFR_WINDOW_NG
 								szMsg = "Window is NG"
 
-							Case 3
+							Case SKDV_CFR_CANCEL
 								szMsg = "Cancel"
 
 							Case Else

@@ -197,12 +197,12 @@ Public Class Sek_Oku
         If iRet = 0 Then iRet = SkDv_ReqInit(hSkDevice)
         If iRet = 0 Then iRet = SkDv_GetMarkConf(hSkDevice, MarkConf)
         MarkConf.iBackSideReading = 1
-        MarkConf.iColumns = 48
+        MarkConf.iColumns = SKDV_COL_MAX
         If iRet = 0 Then iRet = SkDv_SetMarkConf(hSkDevice, MarkConf)
         If iRet = 0 Then iRet = SkDv_GetImageConfEx(hSkDevice, ImgConf)
         If iRet = 0 Then
-            ImgConf.Face(0).iEnable = 1
-            ImgConf.Face(0).iEncoder = 2
+            ImgConf.Face(SKDV_FRONT).iEnable = SKDV_ENABLE
+            ImgConf.Face(SKDV_FRONT).iEncoder = SKIM_ENCODE_JPEG
             iRet = SkDv_SetImageConfEx(hSkDevice, ImgConf)
         End If
         If iRet = 0 Then iRet = SkDv_GetBcrConfEx(hSkDevice, BcrConf)
@@ -239,9 +239,9 @@ Public Class Sek_Oku
         Dim Tip As Byte, Tampon(288) As Byte, Sayi As Integer
         SkDv_PrepareContData(hSkDevice)
         ReDim MarkingsOn(7440), MarkingsArka(7440), Barkod10lu(50)
-        SkDv_GetContDataMarks(hSkDevice, 1, Bilgi, MarkingsArka(0), Boyut)
+        SkDv_GetContDataMarks(hSkDevice, SKDV_BACK, Bilgi, MarkingsArka(0), Boyut)
         Boyut = 7440
-        SkDv_GetContDataMarks(hSkDevice, 0, Bilgi, MarkingsOn(0), Boyut)
+        SkDv_GetContDataMarks(hSkDevice, SKDV_FRONT, Bilgi, MarkingsOn(0), Boyut)
         MarkInfo.rows = Bilgi.iRows
         MarkInfo.columns = Bilgi.iColumns
         If BarkodVar Then SkDv_GetContDataBarcodesCount(hSkDevice, Sayi)
@@ -251,7 +251,7 @@ Public Class Sek_Oku
         Next
         Dim Resim As String = AnaFolderAdi & "\okunan.jpg"
         IO.File.Delete(Resim)
-        SkDv_SaveContJpegImage(hSkDevice, 0, Resim)
+        SkDv_SaveContJpegImage(hSkDevice, SKDV_FRONT, Resim)
         Dim Gecti As Boolean = True
         For F = 1 To ToplamFmtSayaci
             FmtSayaci = F
