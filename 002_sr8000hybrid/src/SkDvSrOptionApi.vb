@@ -27,11 +27,11 @@ Module SkDvSrOptionApi
     <DllImport("SkDvSrSeries.dll", EntryPoint:="SkDv_ReqGetBcrDataCount", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> Public Function SkDv_ReqGetBcrDataCount(ByVal hSkDevice As Integer, ByRef piReadCount As Integer) As Integer
     End Function
     ''' <summary>
-    ''' char_Renamed and pszBarcode are single ByRef Bytes. Pass the first element of Byte arrays so
+    ''' pcBcType and pszBarcode are single ByRef Bytes. Pass the first element of Byte arrays so
     ''' native code writes into those arrays, and size them for the data returned. piDataLen is
     ''' ByRef and can be changed by the call.
     ''' </summary>
-    <DllImport("SkDvSrSeries.dll", EntryPoint:="SkDv_ReqGetBcrData", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> Public Function SkDv_ReqGetBcrData(ByVal hSkDevice As Integer, ByVal iIndex As Integer, ByRef char_Renamed As Byte, ByRef pszBarcode As Byte, ByRef piDataLen As Integer) As Integer
+    <DllImport("SkDvSrSeries.dll", EntryPoint:="SkDv_ReqGetBcrData", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> Public Function SkDv_ReqGetBcrData(ByVal hSkDevice As Integer, ByVal iIndex As Integer, ByRef pcBcType As Byte, ByRef pszBarcode As Byte, ByRef piDataLen As Integer) As Integer
     End Function
 
     <DllImport("SkDvSrSeries.dll", EntryPoint:="SkDv_GetPrinterConf", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> Public Function SkDv_GetPrinterConf(ByVal hSkDevice As Integer, ByRef pPrnConf As SkDvSrSeriesPrm.SK_DV_OPT_PRN_CONF) As Integer
