@@ -1,11 +1,3 @@
-Imports Tesseract
-Imports System.Threading
-Imports System.Resources
-Imports System.Data.SqlClient
-Imports System.Drawing.Drawing2D
-
-
-
 Partial Friend Class Ayarlar
     Inherits System.Windows.Forms.Form
 
