@@ -1,10 +1,8 @@
-#Region "Imports statements"
-
 Option Strict Off
 Option Explicit On
 
 Imports System.IO
-#End Region
+
 Partial Friend Class Ayarlar
     Inherits System.Windows.Forms.Form
 
