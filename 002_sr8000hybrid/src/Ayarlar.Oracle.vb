@@ -587,25 +587,25 @@ PP23:
         OnRenkID(HangiRenk) = Index
         RenkAyarla()
     End Sub
-    Private Sub _Option2_0_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton60.CheckedChanged
+    Private Sub RadioButton60_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton60.CheckedChanged
         Dim Index As Short = 0
         Option2_Click(Index)
     End Sub
 
-    Private Sub _Option2_1_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton59.CheckedChanged
+    Private Sub RadioButton59_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton59.CheckedChanged
         Dim Index As Short = 1
         Option2_Click(Index)
     End Sub
-    Private Sub _Option2_2_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton58.CheckedChanged
+    Private Sub RadioButton58_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton58.CheckedChanged
         Dim Index As Short = 2
         Option2_Click(Index)
     End Sub
 
-    Private Sub _Option2_3_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton57.CheckedChanged
+    Private Sub RadioButton57_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton57.CheckedChanged
         Dim Index As Short = 3
         Option2_Click(Index)
     End Sub
-    Private Sub _Option2_4_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton56.CheckedChanged
+    Private Sub RadioButton56_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton56.CheckedChanged
         Dim Index As Short = 4
         Option2_Click(Index)
     End Sub
