@@ -588,25 +588,20 @@ PP23:
         RenkAyarla()
     End Sub
     Private Sub RadioButton60_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton60.CheckedChanged
-        Dim Index As Short = 0
-        Option2_Click(Index)
+        Option2_Click(0)
     End Sub
 
     Private Sub RadioButton59_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton59.CheckedChanged
-        Dim Index As Short = 1
-        Option2_Click(Index)
+        Option2_Click(1)
     End Sub
     Private Sub RadioButton58_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton58.CheckedChanged
-        Dim Index As Short = 2
-        Option2_Click(Index)
+        Option2_Click(2)
     End Sub
 
     Private Sub RadioButton57_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton57.CheckedChanged
-        Dim Index As Short = 3
-        Option2_Click(Index)
+        Option2_Click(3)
     End Sub
     Private Sub RadioButton56_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton56.CheckedChanged
-        Dim Index As Short = 4
-        Option2_Click(Index)
+        Option2_Click(4)
     End Sub
 End Class
