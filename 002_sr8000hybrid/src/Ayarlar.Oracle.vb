@@ -537,17 +537,17 @@ PP23:
         baslangic = InStr(st, "B=")
         bitis = InStr(baslangic, st, "]")
         ArkaMavi(HangiRenk) = Mid(st, baslangic + 2, bitis - baslangic - 2)
-        ' The flag is True only while Option2_Click re-applies the current foreground choice for
+        ' The flag is True only while OnRenkSec re-applies the current foreground choice for
         ' this pick.
         _colorPickedFromImage = True
         TextBox64.Text = ArkaKirmizi(HangiRenk)
         TextBox65.Text = ArkaYesil(HangiRenk)
         TextBox66.Text = ArkaMavi(HangiRenk)
-        Option2_Click(EskiIndex)
+        OnRenkSec(EskiIndex)
         _colorPickedFromImage = False
     End Sub
 
-    Private Sub Option2_Click(ByRef Index As Short)
+    Private Sub OnRenkSec(ByRef Index As Short)
         Select Case Index
             Case 0
                 ' OnRenk packs the colour as blue, green, red from the high byte down, so 16777215
@@ -588,20 +588,20 @@ PP23:
         RenkAyarla()
     End Sub
     Private Sub RadioButton60_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton60.CheckedChanged
-        Option2_Click(0)
+        OnRenkSec(0)
     End Sub
 
     Private Sub RadioButton59_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton59.CheckedChanged
-        Option2_Click(1)
+        OnRenkSec(1)
     End Sub
     Private Sub RadioButton58_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton58.CheckedChanged
-        Option2_Click(2)
+        OnRenkSec(2)
     End Sub
 
     Private Sub RadioButton57_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton57.CheckedChanged
-        Option2_Click(3)
+        OnRenkSec(3)
     End Sub
     Private Sub RadioButton56_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton56.CheckedChanged
-        Option2_Click(4)
+        OnRenkSec(4)
     End Sub
 End Class
