@@ -234,8 +234,7 @@ Partial Friend Class Ayarlar
     End Sub
 
     Private Sub Check9_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Check9.CheckedChanged
-        Dim Check9_Renamed As Boolean = (Check9.CheckState <> 0)
-        If Check9_Renamed Then
+        If Check9.CheckState <> 0 Then
             Text10.Enabled = True
         Else
             Text10.Enabled = False
