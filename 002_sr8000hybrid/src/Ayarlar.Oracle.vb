@@ -481,14 +481,6 @@ PP23:
 
     Private Sub Picture1_MouseMove(sender As Object, e As MouseEventArgs) Handles Picture1.MouseMove
         On Error Resume Next
-        ' MouseButtons.Left is &H100000, so this gives 1 for left, 2 for right (&H200000) and 4
-        ' for middle (&H400000).
-        Dim Button As Short = e.Button \ &H100000
-        ' Keys.Shift is &H10000, so this gives 1 for Shift, 2 for Control (&H20000) and 4 for Alt
-        ' (&H40000).
-        Dim shift As Short = Control.ModifierKeys \ &H10000
-        Dim x As Single = e.X
-        Dim y As Single = e.Y
         ' While nothing is chosen, moving over the sample previews the colour under the pointer.
         ' The click in Picture1_MouseUp sets Secildi and freezes the preview.
         If Secildi = False Then
@@ -506,10 +498,6 @@ PP23:
         ' GetPixel throws when the pointer is outside the bitmap or no image is loaded. Resume
         ' Next skips such a pick without ending the handler.
         On Error Resume Next
-        Dim Button As Short = e.Button \ &H100000
-        Dim shift As Short = Control.ModifierKeys \ &H10000
-        Dim x As Single = e.X
-        Dim y As Single = e.Y
 
         On Error Resume Next
         Secildi = True
