@@ -498,8 +498,6 @@ PP23:
         ' GetPixel throws when the pointer is outside the bitmap or no image is loaded. Resume
         ' Next skips such a pick without ending the handler.
         On Error Resume Next
-
-        On Error Resume Next
         Secildi = True
         AnaRenk = CObj(Picture1.Image).GetPixel(e.X, e.Y)
         Dim st As String
