@@ -182,7 +182,7 @@ Partial Friend Class Ayarlar
             Using dr As IDataReader = cmd.ExecuteReader
                 Dim i As Integer
                 For i = 0 To dr.FieldCount - 1
-                    ComboBox8.Items.Add(dr.GetName(i).ToString)
+                    ComboBox8.Items.Add(dr.GetName(i))
                 Next i
             End Using
         End Using
@@ -370,7 +370,7 @@ PP23:
             ' Any OracleException from CREATE, not only "name already used", offers to drop and
             ' recreate. If the drop fails, the create is still tried once more.
             Dim cevap As DialogResult
-            cevap = MessageBox.Show(ex.Message.ToString & " Bu tablo silinip tekrar yaratılsın mı?", "MarkReader", MessageBoxButtons.YesNo)
+            cevap = MessageBox.Show(ex.Message & " Bu tablo silinip tekrar yaratılsın mı?", "MarkReader", MessageBoxButtons.YesNo)
             If cevap = Windows.Forms.DialogResult.Yes Then
                 Dim DropCmd As String
                 DropCmd = "DROP TABLE " & OracleTabloAdi
@@ -461,7 +461,7 @@ PP23:
             Using dr As Oracle.DataAccess.Client.OracleDataReader = cmd.ExecuteReader
                 Dim i As Integer
                 For i = 0 To dr.FieldCount - 1
-                    ComboBox9.Items.Add(dr.GetName(i).ToString)
+                    ComboBox9.Items.Add(dr.GetName(i))
                 Next i
             End Using
         End Using

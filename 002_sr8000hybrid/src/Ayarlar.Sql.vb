@@ -400,7 +400,7 @@ devam:
             ' When CREATE fails, the user may drop the existing table and create it again.
             ' Dropping loses its rows. The create is attempted even if the drop failed.
             Dim sonuc As Windows.Forms.DialogResult
-            sonuc = MessageBox.Show(wr.Message.ToString & " Bu tablo silinip tekrar yaratılsın mı?", "MarkReader", MessageBoxButtons.YesNo)
+            sonuc = MessageBox.Show(wr.Message & " Bu tablo silinip tekrar yaratılsın mı?", "MarkReader", MessageBoxButtons.YesNo)
             If sonuc = DialogResult.Yes Then
                 Dim SqlSilKomut As String = "DROP TABLE " & SqlAdiKoru(SQLTabloAdi)
                 Try
