@@ -60,7 +60,7 @@ Partial Friend Class Ayarlar
 
 
         ' The message is only a warning: the empty values are kept and the window still hides.
-        If DogrulamaAlani = "" And (SQLKullan Or (OracleKullan)) And FMTdeDogrulamaVar(1) Then
+        If DogrulamaAlani = "" And (SQLKullan Or OracleKullan) And FMTdeDogrulamaVar(1) Then
             MessageBox.Show("Doğrulama Tablosu / Alanı seçilmedi")
         End If
 
