@@ -1,10 +1,8 @@
-#Region "Imports statements"
-
 Option Strict Off
 Option Explicit On
 
 Imports System.IO
-#End Region
+
 Partial Friend Class Ayarlar
     Inherits System.Windows.Forms.Form
 
@@ -184,7 +182,7 @@ Partial Friend Class Ayarlar
             Using dr As IDataReader = cmd.ExecuteReader
                 Dim i As Integer
                 For i = 0 To dr.FieldCount - 1
-                    ComboBox8.Items.Add(dr.GetName(i).ToString)
+                    ComboBox8.Items.Add(dr.GetName(i))
                 Next i
             End Using
         End Using
@@ -372,7 +370,7 @@ PP23:
             ' Any OracleException from CREATE, not only "name already used", offers to drop and
             ' recreate. If the drop fails, the create is still tried once more.
             Dim cevap As DialogResult
-            cevap = MessageBox.Show(ex.Message.ToString & " Bu tablo silinip tekrar yaratılsın mı?", "MarkReader", MessageBoxButtons.YesNo)
+            cevap = MessageBox.Show(ex.Message & " Bu tablo silinip tekrar yaratılsın mı?", "MarkReader", MessageBoxButtons.YesNo)
             If cevap = Windows.Forms.DialogResult.Yes Then
                 Dim DropCmd As String
                 DropCmd = "DROP TABLE " & OracleTabloAdi
@@ -463,7 +461,7 @@ PP23:
             Using dr As Oracle.DataAccess.Client.OracleDataReader = cmd.ExecuteReader
                 Dim i As Integer
                 For i = 0 To dr.FieldCount - 1
-                    ComboBox9.Items.Add(dr.GetName(i).ToString)
+                    ComboBox9.Items.Add(dr.GetName(i))
                 Next i
             End Using
         End Using
@@ -483,14 +481,6 @@ PP23:
 
     Private Sub Picture1_MouseMove(sender As Object, e As MouseEventArgs) Handles Picture1.MouseMove
         On Error Resume Next
-        ' MouseButtons.Left is &H100000, so this gives 1 for left, 2 for right (&H200000) and 4
-        ' for middle (&H400000).
-        Dim Button As Short = e.Button \ &H100000
-        ' Keys.Shift is &H10000, so this gives 1 for Shift, 2 for Control (&H20000) and 4 for Alt
-        ' (&H40000).
-        Dim shift As Short = Control.ModifierKeys \ &H10000
-        Dim x As Single = e.X
-        Dim y As Single = e.Y
         ' While nothing is chosen, moving over the sample previews the colour under the pointer.
         ' The click in Picture1_MouseUp sets Secildi and freezes the preview.
         If Secildi = False Then
@@ -507,12 +497,6 @@ PP23:
     Private Sub Picture1_MouseUp(sender As Object, e As MouseEventArgs) Handles Picture1.MouseUp
         ' GetPixel throws when the pointer is outside the bitmap or no image is loaded. Resume
         ' Next skips such a pick without ending the handler.
-        On Error Resume Next
-        Dim Button As Short = e.Button \ &H100000
-        Dim shift As Short = Control.ModifierKeys \ &H10000
-        Dim x As Single = e.X
-        Dim y As Single = e.Y
-
         On Error Resume Next
         Secildi = True
         AnaRenk = CObj(Picture1.Image).GetPixel(e.X, e.Y)
@@ -539,17 +523,17 @@ PP23:
         baslangic = InStr(st, "B=")
         bitis = InStr(baslangic, st, "]")
         ArkaMavi(HangiRenk) = Mid(st, baslangic + 2, bitis - baslangic - 2)
-        ' The flag is True only while Option2_Click re-applies the current foreground choice for
+        ' The flag is True only while OnRenkSec re-applies the current foreground choice for
         ' this pick.
         _colorPickedFromImage = True
         TextBox64.Text = ArkaKirmizi(HangiRenk)
         TextBox65.Text = ArkaYesil(HangiRenk)
         TextBox66.Text = ArkaMavi(HangiRenk)
-        Option2_Click(EskiIndex)
+        OnRenkSec(EskiIndex)
         _colorPickedFromImage = False
     End Sub
 
-    Private Sub Option2_Click(ByRef Index As Short)
+    Private Sub OnRenkSec(ByRef Index As Short)
         Select Case Index
             Case 0
                 ' OnRenk packs the colour as blue, green, red from the high byte down, so 16777215
@@ -589,26 +573,21 @@ PP23:
         OnRenkID(HangiRenk) = Index
         RenkAyarla()
     End Sub
-    Private Sub _Option2_0_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton60.CheckedChanged
-        Dim Index As Short = 0
-        Option2_Click(Index)
+    Private Sub RadioButton60_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton60.CheckedChanged
+        OnRenkSec(0)
     End Sub
 
-    Private Sub _Option2_1_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton59.CheckedChanged
-        Dim Index As Short = 1
-        Option2_Click(Index)
+    Private Sub RadioButton59_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton59.CheckedChanged
+        OnRenkSec(1)
     End Sub
-    Private Sub _Option2_2_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton58.CheckedChanged
-        Dim Index As Short = 2
-        Option2_Click(Index)
+    Private Sub RadioButton58_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton58.CheckedChanged
+        OnRenkSec(2)
     End Sub
 
-    Private Sub _Option2_3_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton57.CheckedChanged
-        Dim Index As Short = 3
-        Option2_Click(Index)
+    Private Sub RadioButton57_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton57.CheckedChanged
+        OnRenkSec(3)
     End Sub
-    Private Sub _Option2_4_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton56.CheckedChanged
-        Dim Index As Short = 4
-        Option2_Click(Index)
+    Private Sub RadioButton56_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton56.CheckedChanged
+        OnRenkSec(4)
     End Sub
 End Class
