@@ -3,8 +3,8 @@ Partial Module Module1
     Public koyuluksayaci As Integer
     Public koyuluktoplami As Integer
     Public Function YUSBDikCoz(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer, ByVal onmuarkami As Integer, Par1 As String, Par2 As String) As String
-        Dim Yogunluk, Yogunluk1(1000), Yogunluk2(3), Baslangic, Bitis, SutunLimiti, Artim, Orta, AT, ARt, CozA, k, i, Temp As Integer
-        Dim Obj1, Obj2, getchr, Ybosluk, Baska As String
+        Dim Yogunluk, Yogunluk1(1000), Yogunluk2(3), SutunLimiti, Orta, AT, ARt, k, Temp As Integer
+        Dim Obj1, Ybosluk As String
         Dim SatirA, SatirS, Basl_Sut As Integer
         Dim Satir, Sutun As Integer
         Dim TempS As String
@@ -268,8 +268,8 @@ KUTUCIKSONUC: YUSBDikCoz = CozS
     ''' onmuarkami.
     ''' </summary>
     Public Function YUSBDikCozCoklu(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Short, ByVal YogUst As Short, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Short, ByVal SutAralik As Short, ByVal dinamik As Integer, Par1 As String, Par2 As String) As String
-        Dim Yogunluk As Short, Baslangic, Bitis, SutunLimiti, Artim, Orta, AT, ARt, CozA, k, i, Temp As Integer
-        Dim Obj1, Obj2, getchr, Ybosluk, Baska As String
+        Dim Baslangic, Bitis, Orta, AT, k, Temp As Integer
+        Dim Obj1, Obj2 As String
         Dim SatirA, SatirS As Integer
         Dim Satir As Integer
         Dim TempS As String
@@ -377,11 +377,10 @@ KUTUCIKSONUC: YUSBDikCoz = CozS
     ''' the columns, and takes the letter position from the column.
     ''' </summary>
     Public Function YUSBYanCoz(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer, ByVal onmuarkami As Integer, Par1 As String, Par2 As String) As String
-        Dim Yogunluk, Yogunluk1(1000), Baslangic, Bitis, SutunLimiti, Artim, Orta, AT, ARt, CozA, k, i, Temp As Integer
-        Dim Obj1, getchr, Ybosluk, Baska As String
+        Dim Yogunluk, Yogunluk1(1000), Baslangic, Bitis, Orta, AT, ARt, k, Temp As Integer
+        Dim Obj1, Ybosluk As String
         Dim SatirA, SatirS As Integer
         Dim Satir, Sutun As Integer
-        Dim TempS As String
         Dim SatirGrup, SutunGrup As Integer
         Dim SonYg As Short
         Dim CozS As String
@@ -597,7 +596,7 @@ KUTUCIKSONUC: YUSBYanCoz = CozS
     ''' module-wide UstLimit to YogUst.
     ''' </summary>
     Public Function YUSB_Kutu_Coz(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer, Par1 As String, Par2 As String) As String
-        Dim Yogunluk, t, Mtemp, YAYKx, EhnK, Temp, Bosluk_Sayisi, i As Integer
+        Dim Yogunluk, t, Mtemp, YAYKx, EhnK, Bosluk_Sayisi As Integer
         Dim DtTemp, Cozx_2, CozS, Ybosluk As String
         Dim SatirA, SatirS As Integer
         Dim SonYg As Short

@@ -6,11 +6,9 @@ Partial Module Module1
         ' Decodes a block of boxes in row order and returns one character per box read above
         ' CutoffLevel. Readings at or below the cutoff add nothing, so the result length can vary.
         Dim koy As Integer
-        Dim Kutu_Yok, OncekiKutuYok, NextKutuYok, CunkuKutuVar As Boolean
-        Dim e, c, g, o As Integer
+        Dim e, c, o As Integer
         Dim kutusira As Integer
         Dim s As Integer
-        Dim sonyoðun As String
         Dim yedek As String
         Dim cozyapilan As String
         Dim CozulenString As String
@@ -20,11 +18,6 @@ Partial Module Module1
         Dim y As Short
         Dim lCozs As String
         Dim eskideger As Integer
-        Dim WriteRPT As Boolean
-        Dim EvvelkiKoyuluk As Integer
-        Dim kutumax As Integer
-
-        Dim esiklimo As Integer
 
         eskideger = 0
 
@@ -154,11 +147,9 @@ Partial Module Module1
         ' Returns a single answer for the whole region: the winning letter, Hatali for a double
         ' mark, or the placeholder if nothing passes the cutoff.
         Dim koy As Integer
-        Dim Kutu_Yok, OncekiKutuYok, NextKutuYok, CunkuKutuVar As Boolean
-        Dim e, c, g, o As Integer
+        Dim e, c, o As Integer
         Dim kutusira As Integer
         Dim s As Integer
-        Dim sonyoðun As String
         Dim yedek As String
         Dim cozyapilan As String
         Dim kutubosmu As Boolean
@@ -166,12 +157,8 @@ Partial Module Module1
         Dim x As Integer
         Dim y As Short
         Dim lCozs As String
-        Dim strYeni As String
         Dim strSon As String
         Dim eskideger As Integer
-        Dim WriteRPT As Boolean
-        Dim EvvelkiKoyuluk As Integer
-        Dim esiklimo As Integer
 
         eskideger = 0
         If SkewKullanilsin = True Then
@@ -328,16 +315,9 @@ Partial Module Module1
         Dim y As Short
         Dim e As Integer
         Dim i As Integer
-        Dim yg As Integer
         Dim sat As String
         Dim sutcount As Integer
-        Dim esiklimi As Integer
-        Dim LSItm As String
         Dim lCoz2 As String
-        Dim WriteRPT As Boolean
-        Dim EvvelkiKoyuluk As Integer
-
-        Dim esiklimo As Integer
 
         If SkewKullanilsin = True Then
             YogAlt = 5
@@ -351,13 +331,7 @@ Partial Module Module1
         If Trim(Cozx) = "" Then Cozx = "ABCÇDEFGĞHIİJKLMNOÖPRSŞTUÜVYZ"
 
         Dim yogunlugu As Integer
-        Dim topyog As Integer
-        Dim topx As Integer
-        Dim topy As Integer
-        Dim MetinDegeri As String
         Dim topalan As String
-        Dim ters As Integer
-        Dim saymaya As String
         Dim ctrl As Boolean = False
 
 
@@ -371,16 +345,13 @@ Partial Module Module1
 
         Dim ySayaci As Integer
         topalan = ""
-        Dim karakveri As String
         Dim metniYaz As String
-        Dim xRef As Short
         Dim XYon As Integer
         Dim YYon As Integer
         Dim yBas As Integer
         Dim yBit As Integer
         Dim xBas As Integer
         Dim xBit As Integer
-        Dim z As Integer
 
         lCoz2 = ""
         metniYaz = ""
@@ -505,7 +476,6 @@ Partial Module Module1
         Dim initkomut(3) As Byte
         Dim hata As Long
 
-        Dim gond As Long
         Dim geri As Long
 
         ' Anything other than 0 or 1 falls back to 0.
@@ -549,17 +519,9 @@ Partial Module Module1
         Dim y As Integer
         Dim e As Integer
         Dim i As Integer
-        Dim yg As Integer
-        Dim sat As String
         Dim sutcount As Integer
         Dim eskideger As Integer
-        Dim eklencek As String
-        Dim esiklimi As Integer
-        Dim LSItm As String
         Dim lCoz2 As String
-        Dim WriteRPT As Boolean
-        Dim EvvelkiKoyuluk As Integer
-        Dim esiklimo As Integer
 
         ' Converts the limits to the raw reading scale. For example, YogAlt 3 becomes 75 and
         ' YogUst 10 becomes 152.
@@ -572,23 +534,12 @@ Partial Module Module1
             End If
         End If
 
-        Dim yogunlugu As Integer
-        Dim topyog As Integer
-        Dim topx As Integer
-        Dim topy As Integer
-        Dim MetinDegeri As String
         Dim topalan As String
         Dim ters As Integer
-        Dim saymaya As String
         Dim ctrl As Boolean = False
 
-        Dim s As Integer
-        Dim karakveri As String
         Dim metniYaz As String
-        Dim xRef As Short
         Dim cozxasil As String
-        Dim XOrijinalYonu As Integer 'Ýnputtan gelen X yönü
-        Dim YOrijinalYonu As Integer
         Dim XYon As Integer
         Dim YYon As Integer
         Dim yBas As Integer
@@ -764,18 +715,9 @@ Partial Module Module1
         Dim y As Integer
         Dim e As Integer
         Dim i As Integer
-        Dim yg As Integer
         Dim sat As String
         Dim sutcount As Integer
-        Dim eskideger As Integer
-        Dim eklencek As String
-        Dim esiklimi As Integer
-        Dim LSItm As String
         Dim lCoz2 As String
-        Dim WriteRPT As Boolean
-        Dim EvvelkiKoyuluk As Integer
-
-        Dim esiklimo As Integer
 
         If SkewKullanilsin = True Then
             YogAlt = 5
@@ -786,23 +728,12 @@ Partial Module Module1
             End If
         End If
 
-        Dim yogunlugu As Integer
-        Dim topyog As Integer
-        Dim topx As Integer
-        Dim topy As Integer
-        Dim MetinDegeri As String
         Dim topalan As String
         Dim ters As Integer
-        Dim saymaya As String
         Dim ctrl As Boolean = False
 
-        Dim s As Integer
-        Dim karakveri As String
         Dim metniYaz As String
-        Dim xRef As Short
         Dim cozyapilan As String
-        Dim XOrijinalYonu As Integer 'Ýnputtan gelen X yönü
-        Dim YOrijinalYonu As Integer
         Dim XYon As Integer
         Dim YYon As Integer
         Dim yBas As Integer
