@@ -4,7 +4,7 @@ Module Module8000
     ''' inner loop walks the bubble rows x1..x2. Each column appends one character: its letter,
     ''' Hatali for a double mark, or the blank filler.
     ''' </summary>
-    Function DecodeColumnsUp(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer, ByVal onmuarkami As Integer, ByVal Par1 As String, ByVal Par2 As String) As String
+    Function YUSBDikCoz2(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer, ByVal onmuarkami As Integer, ByVal Par1 As String, ByVal Par2 As String) As String
         Dim c As Integer
         Dim i_name As Short
         Dim onmu As Integer
@@ -276,15 +276,15 @@ Module Module8000
                 End If
             End If
         Next j
-        DecodeColumnsUp = cozyazi
+        YUSBDikCoz2 = cozyazi
     End Function
 
 
     ''' <summary>
-    ''' Multi-answer form of DecodeColumnsUp. Every bubble in a column adds a character: its letter
+    ''' Multi-answer form of YUSBDikCoz2. Every bubble in a column adds a character: its letter
     ''' if it is dark, the filler if not. All marks are kept and Hatali is never produced.
     ''' </summary>
-    Function DecodeColumnsUpMulti(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Short, ByVal YogUst As Short, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Short, ByVal SutAralik As Short, ByVal dinamik As Integer, ByVal Par1 As String, ByVal Par2 As String) As String
+    Function YUSBDikCozCoklu2(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Short, ByVal YogUst As Short, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Short, ByVal SutAralik As Short, ByVal dinamik As Integer, ByVal Par1 As String, ByVal Par2 As String) As String
         Dim onmu As Integer
         Dim i As Integer
         Dim i_name As Short
@@ -407,7 +407,7 @@ Module Module8000
                 End If
             End If
         Next
-        DecodeColumnsUpMulti = sozcuk
+        YUSBDikCozCoklu2 = sozcuk
     End Function
 
 
@@ -415,7 +415,7 @@ Module Module8000
     ''' Decodes one answer per row. The outer loop walks x1..x2 and the inner loop walks the bubbles
     ''' y1..y2, so the cell index is i-1+(j-1)*48, the transpose of the column decoders.
     ''' </summary>
-    Function DecodeSideGrid(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer, ByVal onmuarkami As Integer, ByVal Par1 As String, ByVal Par2 As String) As String
+    Function YUSBYanCoz2(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer, ByVal onmuarkami As Integer, ByVal Par1 As String, ByVal Par2 As String) As String
         Dim c As Integer
         Dim i_name As Short
         Dim see As Integer
@@ -639,14 +639,14 @@ Module Module8000
             ' One character per row, after the dynamic totals for that row are updated.
             sozcuk = sozcuk & eski
         Next j
-        DecodeSideGrid = sozcuk
+        YUSBYanCoz2 = sozcuk
     End Function
 
     ''' <summary>
     ''' Treats the whole block x1..x2 by y1..y2 as one question and returns a single character: the
     ''' winning box's letter, Hatali, or the filler.
     ''' </summary>
-    Function DecodeBoxes(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer, ByVal Par1 As String, ByVal Par2 As String) As String
+    Function YUSB_Kutu_Coz2(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer, ByVal Par1 As String, ByVal Par2 As String) As String
         Dim i As Integer
         Dim p1 As Integer
         Dim p2 As Integer
@@ -758,7 +758,7 @@ Module Module8000
                 End If
             End If
         End While
-        DecodeBoxes = kutuekle
+        YUSB_Kutu_Coz2 = kutuekle
     End Function
 
 
@@ -1204,7 +1204,7 @@ Module Module8000
     ''' Column decoder for readings on a wider scale. The thresholds are converted, and the row
     ''' width comes from MarkInfo.columns instead of 48.
     ''' </summary>
-    Function DecodeColumnsScaled(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer) As String
+    Function MYUSBDikCoz2(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer) As String
         Dim c As Integer
         Dim i_name As Short
         Dim onmu As Integer
@@ -1387,16 +1387,16 @@ Module Module8000
             End If
         Next j
 
-        DecodeColumnsScaled = cozyazi
+        MYUSBDikCoz2 = cozyazi
 
     End Function
 
 
     ''' <summary>
-    ''' Same as DecodeColumnsUpMulti except for the MarkInfo.columns row width and a filler that is
+    ''' Same as YUSBDikCozCoklu2 except for the MarkInfo.columns row width and a filler that is
     ''' always Bosluk. YogAlt and YogUst are used as given, not scaled.
     ''' </summary>
-    Function DecodeColumnsScaledMulti(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Short, ByVal YogUst As Short, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Short, ByVal SutAralik As Short, ByVal dinamik As Integer) As String
+    Function MYUSBDikCozCoklu2(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Short, ByVal YogUst As Short, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Short, ByVal SutAralik As Short, ByVal dinamik As Integer) As String
 
         Dim onmu As Integer
         Dim i As Integer
@@ -1511,12 +1511,12 @@ Module Module8000
                 End If
             End If
         Next
-        DecodeColumnsScaledMulti = sozcuk
+        MYUSBDikCozCoklu2 = sozcuk
     End Function
 
 
     ''' <summary>
-    ''' Row decoder on the wider scale, with the same conversion as DecodeColumnsScaled.
+    ''' Row decoder on the wider scale, with the same conversion as MYUSBDikCoz2.
     ''' </summary>
     Function DecodeSideScaled(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer) As String
         Dim c As Integer
