@@ -16,7 +16,6 @@ Partial Module Module1
         Dim i As Integer
         Dim x As Integer
         Dim y As Short
-        Dim lCozs As String
         Dim eskideger As Integer
 
         eskideger = 0
@@ -45,7 +44,6 @@ Partial Module Module1
         UstLimit = YogUst
 
         yedek = ""
-        lCozs = ""
         kutubosmu = False
 
         x = x1
@@ -136,9 +134,7 @@ Partial Module Module1
             End If
         End While
 
-        lCozs = CozulenString
-
-        YUSB_Kutu_Coz_Coklu = lCozs
+        YUSB_Kutu_Coz_Coklu = CozulenString
 
     End Function
 
@@ -156,7 +152,6 @@ Partial Module Module1
         Dim i As Integer
         Dim x As Integer
         Dim y As Short
-        Dim lCozs As String
         Dim strSon As String
         Dim eskideger As Integer
 
@@ -204,7 +199,6 @@ Partial Module Module1
 
         UstLimit = YogUst
         yedek = ""
-        lCozs = ""
         kutubosmu = False
 
         x = x1
@@ -303,9 +297,8 @@ Partial Module Module1
                 End If
             End If
         End While
-        lCozs = strSon
 
-        YUSB_Kutu_Coz_Ters = lCozs
+        YUSB_Kutu_Coz_Ters = strSon
 
     End Function
     Public Function YUSBYanCozCoklu(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal Par1 As String, ByVal Par2 As String) As String
