@@ -597,7 +597,7 @@ KUTUCIKSONUC: YUSBYanCoz = CozS
     ''' </summary>
     Public Function YUSB_Kutu_Coz(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer, Par1 As String, Par2 As String) As String
         Dim Yogunluk, t, Mtemp, YAYKx, EhnK, Bosluk_Sayisi As Integer
-        Dim Cozx_2, CozS, Ybosluk As String
+        Dim Cozx_2, Ybosluk As String
         Dim SatirA, SatirS As Integer
         Dim SonYg As Short
         Dim Onceki_Yogunluk As Integer = 0
@@ -613,7 +613,6 @@ KUTUCIKSONUC: YUSBYanCoz = CozS
         End If
         Cozx = TurkceyeCevir(Cozx)
         UstLimit = YogUst
-        CozS = ""
         SatirA = x1
         SonYg = YogAlt
         If Par1 = "B" Then Ybosluk = Par2 Else Ybosluk = Bosluk

@@ -9,10 +9,8 @@ Partial Module Module1
         Dim e, c, o As Integer
         Dim kutusira As Integer
         Dim s As Integer
-        Dim yedek As String
         Dim cozyapilan As String
         Dim CozulenString As String
-        Dim kutubosmu As Boolean
         Dim i As Integer
         Dim x As Integer
         Dim y As Short
@@ -42,9 +40,6 @@ Partial Module Module1
 
         Cozx = TurkceyeCevir(Cozx)
         UstLimit = YogUst
-
-        yedek = ""
-        kutubosmu = False
 
         x = x1
         ' y is the floor a box must pass to give its letter; it never rises, so every mark above it
@@ -146,9 +141,7 @@ Partial Module Module1
         Dim e, c, o As Integer
         Dim kutusira As Integer
         Dim s As Integer
-        Dim yedek As String
         Dim cozyapilan As String
-        Dim kutubosmu As Boolean
         Dim i As Integer
         Dim x As Integer
         Dim y As Short
@@ -198,8 +191,6 @@ Partial Module Module1
         Next i2
 
         UstLimit = YogUst
-        yedek = ""
-        kutubosmu = False
 
         x = x1
         y = YogAlt
@@ -323,12 +314,10 @@ Partial Module Module1
 
         If Trim(Cozx) = "" Then Cozx = "ABCÇDEFGĞHIİJKLMNOÖPRSŞTUÜVYZ"
 
-        Dim yogunlugu As Integer
         Dim topalan As String
         Dim ctrl As Boolean = False
 
 
-        yogunlugu = 0
         If InStr(Cozx, "~") Then
             Cozx = "ABCÇDEFGĞHIİJKLMNOÖPRSŞTUÜVYZ"
             ctrl = True
@@ -338,7 +327,6 @@ Partial Module Module1
 
         Dim ySayaci As Integer
         topalan = ""
-        Dim metniYaz As String
         Dim XYon As Integer
         Dim YYon As Integer
         Dim yBas As Integer
@@ -347,7 +335,6 @@ Partial Module Module1
         Dim xBit As Integer
 
         lCoz2 = ""
-        metniYaz = ""
         ' A zero step would never advance the loops below.
         If SatAralik = 0 Then SatAralik = 1
         If SutAralik = 0 Then SutAralik = 1
@@ -465,7 +452,6 @@ Partial Module Module1
         Dim size As Integer = 0
         Dim Readbuff(4000) As Byte
         Dim data(3840) As Byte
-        Dim temp(21) As Byte
         Dim initkomut(3) As Byte
         Dim hata As Long
 
@@ -529,7 +515,6 @@ Partial Module Module1
 
         Dim topalan As String
         Dim ters As Integer
-        Dim ctrl As Boolean = False
 
         Dim metniYaz As String
         Dim cozxasil As String
@@ -722,10 +707,7 @@ Partial Module Module1
         End If
 
         Dim topalan As String
-        Dim ters As Integer
-        Dim ctrl As Boolean = False
 
-        Dim metniYaz As String
         Dim cozyapilan As String
         Dim XYon As Integer
         Dim YYon As Integer
@@ -742,15 +724,12 @@ Partial Module Module1
         If Trim(Cozx) = "" Then Cozx = "ABCÇDEFGĞHIİJKLMNOÖPRSŞTUÜVYZ"
         topalan = ""
 
-        ters = 0
         If InStr(Cozx, "~") Then
             Cozx = "ABCÇDEFGĞHIİJKLMNOÖPRSŞTUÜVYZ"
-            ters = 1
         End If
         Cozx = TurkceyeCevir(Cozx)
         lCoz2 = ""
 
-        metniYaz = ""
         If SatAralik = 0 Then SatAralik = 1
         If SutAralik = 0 Then SutAralik = 1
 

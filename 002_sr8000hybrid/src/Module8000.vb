@@ -653,9 +653,7 @@ Module Module8000
         Dim p3 As Integer
         Dim miktar As Integer
         Dim miktarsut As Integer
-        Dim sonuc As String
         Dim koycoz As String
-        Dim bilgi As String
         Dim j As Integer
         Dim AltLimit As Short
         Dim maxyogunluk As Integer
@@ -681,8 +679,6 @@ Module Module8000
 
         ' UstLimit is not local; every call overwrites it with this call's YogUst.
         UstLimit = YogUst
-        sonuc = ""
-        bilgi = ""
         j = x1
         AltLimit = YogAlt
         If Par1 = "B" Then
@@ -773,9 +769,7 @@ Module Module8000
         Dim p3 As Integer
         Dim miktar As Integer
         Dim miktarsut As Integer
-        Dim sonuc As String
         Dim koycoz As String
-        Dim bilgi As String
         Dim j As Integer
         Dim AltLimit As Short
         Dim maxyogunluk As Integer
@@ -799,8 +793,6 @@ Module Module8000
         Cozx = TurkceyeCevir(Cozx)
 
         UstLimit = YogUst
-        sonuc = ""
-        bilgi = ""
         j = x1
         AltLimit = YogAlt
         kutuekleme = ""
@@ -882,9 +874,7 @@ Module Module8000
         Dim p3 As Integer
         Dim miktar As Integer
         Dim miktarsut As Integer
-        Dim sonuc As String
         Dim koycoz As String
-        Dim bilgi As String
         Dim j As Integer
         Dim AltLimit As Short
         Dim maxyogunluk As Integer
@@ -932,8 +922,6 @@ Module Module8000
             Cozx = Cozx & SatirlarDizisi(ikisat)
         Next
         UstLimit = YogUst
-        sonuc = ""
-        bilgi = ""
         j = x1
         AltLimit = YogAlt
         ' CutoffLevel is shared. The value set here stays in effect for later box decoders that
@@ -1148,7 +1136,6 @@ Module Module8000
         Dim rx As Long, sx As Long
         Dim getinfo(4000) As Byte
         Dim stemp(3840) As Byte
-        Dim baslangic(21) As Byte
         Dim qgelen(3) As Byte
         Dim i As Integer
         Dim j As Integer
@@ -1714,9 +1701,7 @@ Module Module8000
         Dim p3 As Integer
         Dim miktar As Integer
         Dim miktarsut As Integer
-        Dim sonuc As String
         Dim koycoz As String
-        Dim bilgi As String
         Dim j As Integer
         Dim AltLimit As Short
         Dim maxyogunluk As Integer
@@ -1742,8 +1727,6 @@ Module Module8000
         Cozx = TurkceyeCevir(Cozx)
 
         UstLimit = YogUst
-        sonuc = ""
-        bilgi = ""
         j = x1
         AltLimit = YogAlt
         kutuekle = Bosluk
