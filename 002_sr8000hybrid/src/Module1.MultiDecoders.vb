@@ -6,25 +6,15 @@ Partial Module Module1
         ' Decodes a block of boxes in row order and returns one character per box read above
         ' CutoffLevel. Readings at or below the cutoff add nothing, so the result length can vary.
         Dim koy As Integer
-        Dim Kutu_Yok, OncekiKutuYok, NextKutuYok, CunkuKutuVar As Boolean
-        Dim e, c, g, o As Integer
+        Dim e, c, o As Integer
         Dim kutusira As Integer
         Dim s As Integer
-        Dim sonyoðun As String
-        Dim yedek As String
         Dim cozyapilan As String
         Dim CozulenString As String
-        Dim kutubosmu As Boolean
         Dim i As Integer
         Dim x As Integer
         Dim y As Short
-        Dim lCozs As String
         Dim eskideger As Integer
-        Dim WriteRPT As Boolean
-        Dim EvvelkiKoyuluk As Integer
-        Dim kutumax As Integer
-
-        Dim esiklimo As Integer
 
         eskideger = 0
 
@@ -50,10 +40,6 @@ Partial Module Module1
 
         Cozx = TurkceyeCevir(Cozx)
         UstLimit = YogUst
-
-        yedek = ""
-        lCozs = ""
-        kutubosmu = False
 
         x = x1
         ' y is the floor a box must pass to give its letter; it never rises, so every mark above it
@@ -143,9 +129,7 @@ Partial Module Module1
             End If
         End While
 
-        lCozs = CozulenString
-
-        YUSB_Kutu_Coz_Coklu = lCozs
+        YUSB_Kutu_Coz_Coklu = CozulenString
 
     End Function
 
@@ -154,24 +138,15 @@ Partial Module Module1
         ' Returns a single answer for the whole region: the winning letter, Hatali for a double
         ' mark, or the placeholder if nothing passes the cutoff.
         Dim koy As Integer
-        Dim Kutu_Yok, OncekiKutuYok, NextKutuYok, CunkuKutuVar As Boolean
-        Dim e, c, g, o As Integer
+        Dim e, c, o As Integer
         Dim kutusira As Integer
         Dim s As Integer
-        Dim sonyoðun As String
-        Dim yedek As String
         Dim cozyapilan As String
-        Dim kutubosmu As Boolean
         Dim i As Integer
         Dim x As Integer
         Dim y As Short
-        Dim lCozs As String
-        Dim strYeni As String
         Dim strSon As String
         Dim eskideger As Integer
-        Dim WriteRPT As Boolean
-        Dim EvvelkiKoyuluk As Integer
-        Dim esiklimo As Integer
 
         eskideger = 0
         If SkewKullanilsin = True Then
@@ -216,9 +191,6 @@ Partial Module Module1
         Next i2
 
         UstLimit = YogUst
-        yedek = ""
-        lCozs = ""
-        kutubosmu = False
 
         x = x1
         y = YogAlt
@@ -316,9 +288,8 @@ Partial Module Module1
                 End If
             End If
         End While
-        lCozs = strSon
 
-        YUSB_Kutu_Coz_Ters = lCozs
+        YUSB_Kutu_Coz_Ters = strSon
 
     End Function
     Public Function YUSBYanCozCoklu(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal Par1 As String, ByVal Par2 As String) As String
@@ -328,16 +299,9 @@ Partial Module Module1
         Dim y As Short
         Dim e As Integer
         Dim i As Integer
-        Dim yg As Integer
         Dim sat As String
         Dim sutcount As Integer
-        Dim esiklimi As Integer
-        Dim LSItm As String
         Dim lCoz2 As String
-        Dim WriteRPT As Boolean
-        Dim EvvelkiKoyuluk As Integer
-
-        Dim esiklimo As Integer
 
         If SkewKullanilsin = True Then
             YogAlt = 5
@@ -350,18 +314,10 @@ Partial Module Module1
 
         If Trim(Cozx) = "" Then Cozx = "ABCÇDEFGĞHIİJKLMNOÖPRSŞTUÜVYZ"
 
-        Dim yogunlugu As Integer
-        Dim topyog As Integer
-        Dim topx As Integer
-        Dim topy As Integer
-        Dim MetinDegeri As String
         Dim topalan As String
-        Dim ters As Integer
-        Dim saymaya As String
         Dim ctrl As Boolean = False
 
 
-        yogunlugu = 0
         If InStr(Cozx, "~") Then
             Cozx = "ABCÇDEFGĞHIİJKLMNOÖPRSŞTUÜVYZ"
             ctrl = True
@@ -371,19 +327,14 @@ Partial Module Module1
 
         Dim ySayaci As Integer
         topalan = ""
-        Dim karakveri As String
-        Dim metniYaz As String
-        Dim xRef As Short
         Dim XYon As Integer
         Dim YYon As Integer
         Dim yBas As Integer
         Dim yBit As Integer
         Dim xBas As Integer
         Dim xBit As Integer
-        Dim z As Integer
 
         lCoz2 = ""
-        metniYaz = ""
         ' A zero step would never advance the loops below.
         If SatAralik = 0 Then SatAralik = 1
         If SutAralik = 0 Then SutAralik = 1
@@ -501,11 +452,9 @@ Partial Module Module1
         Dim size As Integer = 0
         Dim Readbuff(4000) As Byte
         Dim data(3840) As Byte
-        Dim temp(21) As Byte
         Dim initkomut(3) As Byte
         Dim hata As Long
 
-        Dim gond As Long
         Dim geri As Long
 
         ' Anything other than 0 or 1 falls back to 0.
@@ -549,17 +498,9 @@ Partial Module Module1
         Dim y As Integer
         Dim e As Integer
         Dim i As Integer
-        Dim yg As Integer
-        Dim sat As String
         Dim sutcount As Integer
         Dim eskideger As Integer
-        Dim eklencek As String
-        Dim esiklimi As Integer
-        Dim LSItm As String
         Dim lCoz2 As String
-        Dim WriteRPT As Boolean
-        Dim EvvelkiKoyuluk As Integer
-        Dim esiklimo As Integer
 
         ' Converts the limits to the raw reading scale. For example, YogAlt 3 becomes 75 and
         ' YogUst 10 becomes 152.
@@ -572,23 +513,11 @@ Partial Module Module1
             End If
         End If
 
-        Dim yogunlugu As Integer
-        Dim topyog As Integer
-        Dim topx As Integer
-        Dim topy As Integer
-        Dim MetinDegeri As String
         Dim topalan As String
         Dim ters As Integer
-        Dim saymaya As String
-        Dim ctrl As Boolean = False
 
-        Dim s As Integer
-        Dim karakveri As String
         Dim metniYaz As String
-        Dim xRef As Short
         Dim cozxasil As String
-        Dim XOrijinalYonu As Integer 'Ýnputtan gelen X yönü
-        Dim YOrijinalYonu As Integer
         Dim XYon As Integer
         Dim YYon As Integer
         Dim yBas As Integer
@@ -764,18 +693,9 @@ Partial Module Module1
         Dim y As Integer
         Dim e As Integer
         Dim i As Integer
-        Dim yg As Integer
         Dim sat As String
         Dim sutcount As Integer
-        Dim eskideger As Integer
-        Dim eklencek As String
-        Dim esiklimi As Integer
-        Dim LSItm As String
         Dim lCoz2 As String
-        Dim WriteRPT As Boolean
-        Dim EvvelkiKoyuluk As Integer
-
-        Dim esiklimo As Integer
 
         If SkewKullanilsin = True Then
             YogAlt = 5
@@ -786,23 +706,9 @@ Partial Module Module1
             End If
         End If
 
-        Dim yogunlugu As Integer
-        Dim topyog As Integer
-        Dim topx As Integer
-        Dim topy As Integer
-        Dim MetinDegeri As String
         Dim topalan As String
-        Dim ters As Integer
-        Dim saymaya As String
-        Dim ctrl As Boolean = False
 
-        Dim s As Integer
-        Dim karakveri As String
-        Dim metniYaz As String
-        Dim xRef As Short
         Dim cozyapilan As String
-        Dim XOrijinalYonu As Integer 'Ýnputtan gelen X yönü
-        Dim YOrijinalYonu As Integer
         Dim XYon As Integer
         Dim YYon As Integer
         Dim yBas As Integer
@@ -818,15 +724,12 @@ Partial Module Module1
         If Trim(Cozx) = "" Then Cozx = "ABCÇDEFGĞHIİJKLMNOÖPRSŞTUÜVYZ"
         topalan = ""
 
-        ters = 0
         If InStr(Cozx, "~") Then
             Cozx = "ABCÇDEFGĞHIİJKLMNOÖPRSŞTUÜVYZ"
-            ters = 1
         End If
         Cozx = TurkceyeCevir(Cozx)
         lCoz2 = ""
 
-        metniYaz = ""
         If SatAralik = 0 Then SatAralik = 1
         If SutAralik = 0 Then SutAralik = 1
 
