@@ -1,9 +1,3 @@
-Imports System.Net.Mail
-Imports System.IO
-Imports System.Text
-Imports System.Drawing.Printing
-Imports System.Data.OleDb
-Imports System.Drawing.Drawing2D
 Imports System.Drawing
 Partial Module Module1
     Public CropArka As Integer

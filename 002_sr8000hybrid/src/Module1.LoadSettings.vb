@@ -1,7 +1,3 @@
-Imports System.Drawing.Imaging
-Imports ZXing
-Imports System.Data.OleDb
-Imports System.Drawing.Printing
 Partial Module Module1
     ''' <summary>
     ''' Loads settings from a plain text file with one value per line, read strictly in order. Each

@@ -1,11 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports VB = Microsoft.VisualBasic
-Imports System.Drawing.Imaging
-Imports Oracle.DataAccess.Client
-Imports System.Data.SqlClient
-
 Partial Module Module1
 ''' <summary>
 ''' Copies the operator's choices from the Ayarlar and Sek_Oku screens into shared variables,
