@@ -171,18 +171,18 @@ begin:
                                     Dim MevcutDeger As String = Cozum(FmtSayaci, SatSayisi)
                                     If Trim(MevcutDeger) = "" Then
                                     End If
-                                    Dim Gecici123 As String
-                                    Gecici123 = InputBox(HtyTxt, , MevcutDeger)
+                                    Dim Girilen As String
+                                    Girilen = InputBox(HtyTxt, , MevcutDeger)
                                     ' Input is fitted to UZUN. With UZUN 5, "12" becomes "12   "
                                     ' and "1234567" becomes "12345". A cancelled InputBox returns
                                     ' "", which leaves the field all spaces.
-                                    If Len(Gecici123) = UZUN(FmtSayaci, SatSayisi) Then
-                                        Cozum(FmtSayaci, SatSayisi) = Gecici123
+                                    If Len(Girilen) = UZUN(FmtSayaci, SatSayisi) Then
+                                        Cozum(FmtSayaci, SatSayisi) = Girilen
                                     Else
-                                        If Len(Gecici123) < UZUN(FmtSayaci, SatSayisi) Then
-                                            Cozum(FmtSayaci, SatSayisi) = Gecici123 & Space(UZUN(FmtSayaci, SatSayisi) - Len(Gecici123))
+                                        If Len(Girilen) < UZUN(FmtSayaci, SatSayisi) Then
+                                            Cozum(FmtSayaci, SatSayisi) = Girilen & Space(UZUN(FmtSayaci, SatSayisi) - Len(Girilen))
                                         Else
-                                            Cozum(FmtSayaci, SatSayisi) = Mid(Gecici123, 1, UZUN(FmtSayaci, SatSayisi))
+                                            Cozum(FmtSayaci, SatSayisi) = Mid(Girilen, 1, UZUN(FmtSayaci, SatSayisi))
                                         End If
                                     End If
                                     Dim ToplaDur As Integer
@@ -244,15 +244,15 @@ continue2:
                                 Dim MevcutDeger As String = Cozum(FmtSayaci, SatSayisi)
                                 If Trim(MevcutDeger) = "" Then
                                 End If
-                                Dim Gecici123 As String
-                                Gecici123 = InputBox("Lütfen yazınız " & LabelTmp, "Okuma", MevcutDeger)
-                                If Len(Gecici123) = UZUN(FmtSayaci, SatSayisi) Then
-                                    Cozum(FmtSayaci, SatSayisi) = Gecici123
+                                Dim Girilen As String
+                                Girilen = InputBox("Lütfen yazınız " & LabelTmp, "Okuma", MevcutDeger)
+                                If Len(Girilen) = UZUN(FmtSayaci, SatSayisi) Then
+                                    Cozum(FmtSayaci, SatSayisi) = Girilen
                                 Else
-                                    If Len(Gecici123) < UZUN(FmtSayaci, SatSayisi) Then
-                                        Cozum(FmtSayaci, SatSayisi) = Gecici123 & Space(UZUN(FmtSayaci, SatSayisi) - Len(Gecici123))
+                                    If Len(Girilen) < UZUN(FmtSayaci, SatSayisi) Then
+                                        Cozum(FmtSayaci, SatSayisi) = Girilen & Space(UZUN(FmtSayaci, SatSayisi) - Len(Girilen))
                                     Else
-                                        Cozum(FmtSayaci, SatSayisi) = Mid(Gecici123, 1, UZUN(FmtSayaci, SatSayisi))
+                                        Cozum(FmtSayaci, SatSayisi) = Mid(Girilen, 1, UZUN(FmtSayaci, SatSayisi))
                                     End If
                                 End If
                                 Dim ToplaDur As Integer
@@ -320,15 +320,15 @@ begin3:
                             GoTo begin3
 continue3:
                             HtyTxt = "Lütfen yazınız" & LabelTmp
-                            Dim Gecici123 As String
-                            Gecici123 = InputBox(HtyTxt, "Okuma", Cozum(FmtSayaci, SatSayisi))
-                            If Len(Gecici123) = UZUN(FmtSayaci, SatSayisi) Then
-                                Cozum(FmtSayaci, SatSayisi) = Gecici123
+                            Dim Girilen As String
+                            Girilen = InputBox(HtyTxt, "Okuma", Cozum(FmtSayaci, SatSayisi))
+                            If Len(Girilen) = UZUN(FmtSayaci, SatSayisi) Then
+                                Cozum(FmtSayaci, SatSayisi) = Girilen
                             Else
-                                If Len(Gecici123) < UZUN(FmtSayaci, SatSayisi) Then
-                                    Cozum(FmtSayaci, SatSayisi) = Gecici123 & Space(UZUN(FmtSayaci, SatSayisi) - Len(Gecici123))
+                                If Len(Girilen) < UZUN(FmtSayaci, SatSayisi) Then
+                                    Cozum(FmtSayaci, SatSayisi) = Girilen & Space(UZUN(FmtSayaci, SatSayisi) - Len(Girilen))
                                 Else
-                                    Cozum(FmtSayaci, SatSayisi) = Mid(Gecici123, 1, UZUN(FmtSayaci, SatSayisi))
+                                    Cozum(FmtSayaci, SatSayisi) = Mid(Girilen, 1, UZUN(FmtSayaci, SatSayisi))
                                 End If
                             End If
                             Dim ToplaDur As Integer
@@ -487,15 +487,15 @@ continue4:
                             Dim MevcutDeger As String = Cozum(FmtSayaci, SatSayisi)
                             If Trim(MevcutDeger) = "" Then
                             End If
-                            Dim Gecici123 As String
-                            Gecici123 = InputBox("Lütfen yazınız " & LabelTmp, "Okuma", MevcutDeger)
-                            If Len(Gecici123) = UZUN(FmtSayaci, SatSayisi) Then
-                                Cozum(FmtSayaci, SatSayisi) = Gecici123
+                            Dim Girilen As String
+                            Girilen = InputBox("Lütfen yazınız " & LabelTmp, "Okuma", MevcutDeger)
+                            If Len(Girilen) = UZUN(FmtSayaci, SatSayisi) Then
+                                Cozum(FmtSayaci, SatSayisi) = Girilen
                             Else
-                                If Len(Gecici123) < UZUN(FmtSayaci, SatSayisi) Then
-                                    Cozum(FmtSayaci, SatSayisi) = Gecici123 & Space(UZUN(FmtSayaci, SatSayisi) - Len(Gecici123))
+                                If Len(Girilen) < UZUN(FmtSayaci, SatSayisi) Then
+                                    Cozum(FmtSayaci, SatSayisi) = Girilen & Space(UZUN(FmtSayaci, SatSayisi) - Len(Girilen))
                                 Else
-                                    Cozum(FmtSayaci, SatSayisi) = Mid(Gecici123, 1, UZUN(FmtSayaci, SatSayisi))
+                                    Cozum(FmtSayaci, SatSayisi) = Mid(Girilen, 1, UZUN(FmtSayaci, SatSayisi))
                                 End If
                             End If
                             Dim ToplaDur As Integer
@@ -540,15 +540,15 @@ continue5:
                             Dim MevcutDeger As String = Cozum(FmtSayaci, SatSayisi)
                             If Trim(MevcutDeger) = "" Then
                             End If
-                            Dim Gecici123 As String
-                            Gecici123 = InputBox("Lütfen yazınız " & LabelTmp, "Okuma", MevcutDeger)
-                            If Len(Gecici123) = UZUN(FmtSayaci, SatSayisi) Then
-                                Cozum(FmtSayaci, SatSayisi) = Gecici123
+                            Dim Girilen As String
+                            Girilen = InputBox("Lütfen yazınız " & LabelTmp, "Okuma", MevcutDeger)
+                            If Len(Girilen) = UZUN(FmtSayaci, SatSayisi) Then
+                                Cozum(FmtSayaci, SatSayisi) = Girilen
                             Else
-                                If Len(Gecici123) < UZUN(FmtSayaci, SatSayisi) Then
-                                    Cozum(FmtSayaci, SatSayisi) = Gecici123 & Space(UZUN(FmtSayaci, SatSayisi) - Len(Gecici123))
+                                If Len(Girilen) < UZUN(FmtSayaci, SatSayisi) Then
+                                    Cozum(FmtSayaci, SatSayisi) = Girilen & Space(UZUN(FmtSayaci, SatSayisi) - Len(Girilen))
                                 Else
-                                    Cozum(FmtSayaci, SatSayisi) = Mid(Gecici123, 1, UZUN(FmtSayaci, SatSayisi))
+                                    Cozum(FmtSayaci, SatSayisi) = Mid(Girilen, 1, UZUN(FmtSayaci, SatSayisi))
                                 End If
                             End If
                             Dim ToplaDur As Integer
