@@ -424,8 +424,6 @@ bitis123:
                     ' name set; any matching record passes. The SQL Server and Oracle checks both
                     ' run when both providers are enabled.
                     If DogrulanacakAlan(FmtSayaci, SatSayisi) = "1" And SQLKullan And DogrulamaAlani <> "" Then
-                        Dim OkRcds As String
-                        OkRcds = Cozum(FmtSayaci, SatSayisi)
                         Dim KayitBulundu As Boolean = False
                         Dim SqlKomutu As New SqlClient.SqlCommand("Select * from " & DogrulamaTablosu & " where " & DogrulamaAlani & "=@Deger", SQLBaglantisiY)
                         SqlKomutu.Parameters.AddWithValue("@Deger", Cozum(FmtSayaci, SatSayisi))
@@ -440,8 +438,6 @@ bitis123:
                         End If
                     End If
                     If DogrulanacakAlan(FmtSayaci, SatSayisi) = "1" And OracleKullan And DogrulamaAlani <> "" Then
-                        Dim OkRcds As String
-                        OkRcds = Cozum(FmtSayaci, SatSayisi)
                         Dim KayitBulundu As Boolean = False
                         Dim Komut As New Oracle.DataAccess.Client.OracleCommand("Select * from " & DogrulamaTablosu & " where " & DogrulamaAlani & "=:Deger", OracleBaglantisi)
                         Komut.Parameters.Add("Deger", Cozum(FmtSayaci, SatSayisi))
@@ -457,8 +453,6 @@ bitis123:
                     End If
                 Else
                     If DogrulanacakAlan(FmtSayaci, SatSayisi) = "1" And SQLKullan And DogrulamaAlani <> "" Then
-                        Dim OkRcds As String
-                        OkRcds = Cozum(FmtSayaci, SatSayisi)
                         Dim KayitBulundu As Boolean = False
                         Dim SqlKomutu As New SqlClient.SqlCommand("Select * from " & DogrulamaTablosu & " where " & DogrulamaAlani & "=@Deger", SQLBaglantisiY)
                         SqlKomutu.Parameters.AddWithValue("@Deger", Cozum(FmtSayaci, SatSayisi))
@@ -514,8 +508,6 @@ continue4:
                         End If
                     End If
                     If DogrulanacakAlan(FmtSayaci, SatSayisi) = "1" And OracleKullan And DogrulamaAlani <> "" Then
-                        Dim OkRcds As String
-                        OkRcds = Cozum(FmtSayaci, SatSayisi)
                         Dim KayitBulundu As Boolean = False
                         Dim Komut As New Oracle.DataAccess.Client.OracleCommand("Select * from " & DogrulamaTablosu & " where " & DogrulamaAlani & "=:Deger", OracleBaglantisi)
                         Komut.Parameters.Add("Deger", Cozum(FmtSayaci, SatSayisi))
