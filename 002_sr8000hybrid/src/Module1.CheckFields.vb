@@ -169,8 +169,6 @@ begin:
 [continue]:
                                     HtyTxt = "Lütfen yazınız " & LabelTmp
                                     Dim MevcutDeger As String = Cozum(FmtSayaci, SatSayisi)
-                                    If Trim(MevcutDeger) = "" Then
-                                    End If
                                     Dim Girilen As String
                                     Girilen = InputBox(HtyTxt, , MevcutDeger)
                                     ' Input is fitted to UZUN. With UZUN 5, "12" becomes "12   "
@@ -242,8 +240,6 @@ begin2:
                                 GoTo begin2
 continue2:
                                 Dim MevcutDeger As String = Cozum(FmtSayaci, SatSayisi)
-                                If Trim(MevcutDeger) = "" Then
-                                End If
                                 Dim Girilen As String
                                 Girilen = InputBox("Lütfen yazınız " & LabelTmp, "Okuma", MevcutDeger)
                                 If Len(Girilen) = UZUN(FmtSayaci, SatSayisi) Then
@@ -479,8 +475,6 @@ begin4:
                             GoTo begin4
 continue4:
                             Dim MevcutDeger As String = Cozum(FmtSayaci, SatSayisi)
-                            If Trim(MevcutDeger) = "" Then
-                            End If
                             Dim Girilen As String
                             Girilen = InputBox("Lütfen yazınız " & LabelTmp, "Okuma", MevcutDeger)
                             If Len(Girilen) = UZUN(FmtSayaci, SatSayisi) Then
@@ -530,8 +524,6 @@ begin5:
                             GoTo begin5
 continue5:
                             Dim MevcutDeger As String = Cozum(FmtSayaci, SatSayisi)
-                            If Trim(MevcutDeger) = "" Then
-                            End If
                             Dim Girilen As String
                             Girilen = InputBox("Lütfen yazınız " & LabelTmp, "Okuma", MevcutDeger)
                             If Len(Girilen) = UZUN(FmtSayaci, SatSayisi) Then
