@@ -8,9 +8,6 @@ Partial Module Module1
 ''' AnaFolderAdi, one value per line.
 ''' </summary>
 Public Sub AyarKaydet(ByVal dosyaadiayar As String)
-        Dim maxsor3 As Integer
-
-        maxsor3 = 39
         ' Any runtime error from here on is skipped and the next line runs. If CSng or CInt fails
         ' on a blank or non-numeric box, that variable keeps its previous value. If the file
         ' cannot be opened, every PrintLine below fails: nothing is written, and the error is left
