@@ -58,7 +58,7 @@ Partial Module Module1
                     If Len(Sabit(FmtSayaci, ii)) > UZUN(FmtSayaci, ii) Then
                         End_Deg = Mid(Sabit(FmtSayaci, ii), 1, UZUN(FmtSayaci, ii))
                     Else
-                        End_Deg = (Sabit(FmtSayaci, ii) & Space((UZUN(FmtSayaci, ii) - Len(Sabit(FmtSayaci, ii)))))
+                        End_Deg = Sabit(FmtSayaci, ii) & Space(UZUN(FmtSayaci, ii) - Len(Sabit(FmtSayaci, ii)))
                     End If
                     Cozum(FmtSayaci, ii) = End_Deg
                 ElseIf a = "R" Then
@@ -67,7 +67,7 @@ Partial Module Module1
                     Else
                         ' The counter is zero-padded on the left, so "7" with UZUN 4 becomes
                         ' "0007".
-                        End_Deg = (New String("0"c, UZUN(FmtSayaci, ii) - Len(Artan(FmtSayaci, ii)))) & Artan(FmtSayaci, ii)
+                        End_Deg = New String("0"c, UZUN(FmtSayaci, ii) - Len(Artan(FmtSayaci, ii))) & Artan(FmtSayaci, ii)
                     End If
                     Cozum(FmtSayaci, ii) = End_Deg
                     ' The string is added numerically and stored back, so "7" becomes "8" for the
