@@ -299,7 +299,7 @@ devamet2:
                     Case "P"
                         ' A wholly blank P field is accepted as it is. Only a value containing
                         ' Bosluk prompts, and it prompts whatever Dursun holds.
-                        If Len(Trim(Cozum(FmtSayaci, SatSayisi))) = 0 Then GoTo bitis123
+                        If Len(Trim(Cozum(FmtSayaci, SatSayisi))) = 0 Then GoTo bitis3
 
                         If InStr(Cozum(FmtSayaci, SatSayisi), Bosluk, CompareMethod.Binary) Then
 begin3:
@@ -333,14 +333,14 @@ continue3:
                             HtyTxt = HtyTxt & "Hayır : Onaylamıyorum hatalı kagit" & vbCr
                             HtyTxt = HtyTxt & "İptal : Tekrar düzelteceğim"
                             ToplaDur = MsgBox(HtyTxt, 3)
-                            If ToplaDur = 6 Then GoTo bitis123
+                            If ToplaDur = 6 Then GoTo bitis3
                             If ToplaDur = 7 Then
                                 no_problem = False
                                 GoTo icikontrolden
                             End If
                             If ToplaDur = 2 Then GoTo continue3
                         End If
-bitis123:
+bitis3:
                     Case "T"
                         ' A blank T field takes the next serial from Artan, left-padded with zeros
                         ' to UZUN; a longer serial keeps its first UZUN characters. With UZUN 5
