@@ -169,20 +169,18 @@ begin:
 [continue]:
                                     HtyTxt = "Lütfen yazınız " & LabelTmp
                                     Dim MevcutDeger As String = Cozum(FmtSayaci, SatSayisi)
-                                    If Trim(MevcutDeger) = "" Then
-                                    End If
-                                    Dim Gecici123 As String
-                                    Gecici123 = InputBox(HtyTxt, , MevcutDeger)
+                                    Dim Girilen As String
+                                    Girilen = InputBox(HtyTxt, , MevcutDeger)
                                     ' Input is fitted to UZUN. With UZUN 5, "12" becomes "12   "
                                     ' and "1234567" becomes "12345". A cancelled InputBox returns
                                     ' "", which leaves the field all spaces.
-                                    If Len(Gecici123) = UZUN(FmtSayaci, SatSayisi) Then
-                                        Cozum(FmtSayaci, SatSayisi) = Gecici123
+                                    If Len(Girilen) = UZUN(FmtSayaci, SatSayisi) Then
+                                        Cozum(FmtSayaci, SatSayisi) = Girilen
                                     Else
-                                        If Len(Gecici123) < UZUN(FmtSayaci, SatSayisi) Then
-                                            Cozum(FmtSayaci, SatSayisi) = Gecici123 & Space(UZUN(FmtSayaci, SatSayisi) - Len(Gecici123))
+                                        If Len(Girilen) < UZUN(FmtSayaci, SatSayisi) Then
+                                            Cozum(FmtSayaci, SatSayisi) = Girilen & Space(UZUN(FmtSayaci, SatSayisi) - Len(Girilen))
                                         Else
-                                            Cozum(FmtSayaci, SatSayisi) = Mid(Gecici123, 1, UZUN(FmtSayaci, SatSayisi))
+                                            Cozum(FmtSayaci, SatSayisi) = Mid(Girilen, 1, UZUN(FmtSayaci, SatSayisi))
                                         End If
                                     End If
                                     Dim ToplaDur As Integer
@@ -242,17 +240,15 @@ begin2:
                                 GoTo begin2
 continue2:
                                 Dim MevcutDeger As String = Cozum(FmtSayaci, SatSayisi)
-                                If Trim(MevcutDeger) = "" Then
-                                End If
-                                Dim Gecici123 As String
-                                Gecici123 = InputBox("Lütfen yazınız " & LabelTmp, "Okuma", MevcutDeger)
-                                If Len(Gecici123) = UZUN(FmtSayaci, SatSayisi) Then
-                                    Cozum(FmtSayaci, SatSayisi) = Gecici123
+                                Dim Girilen As String
+                                Girilen = InputBox("Lütfen yazınız " & LabelTmp, "Okuma", MevcutDeger)
+                                If Len(Girilen) = UZUN(FmtSayaci, SatSayisi) Then
+                                    Cozum(FmtSayaci, SatSayisi) = Girilen
                                 Else
-                                    If Len(Gecici123) < UZUN(FmtSayaci, SatSayisi) Then
-                                        Cozum(FmtSayaci, SatSayisi) = Gecici123 & Space(UZUN(FmtSayaci, SatSayisi) - Len(Gecici123))
+                                    If Len(Girilen) < UZUN(FmtSayaci, SatSayisi) Then
+                                        Cozum(FmtSayaci, SatSayisi) = Girilen & Space(UZUN(FmtSayaci, SatSayisi) - Len(Girilen))
                                     Else
-                                        Cozum(FmtSayaci, SatSayisi) = Mid(Gecici123, 1, UZUN(FmtSayaci, SatSayisi))
+                                        Cozum(FmtSayaci, SatSayisi) = Mid(Girilen, 1, UZUN(FmtSayaci, SatSayisi))
                                     End If
                                 End If
                                 Dim ToplaDur As Integer
@@ -303,7 +299,7 @@ devamet2:
                     Case "P"
                         ' A wholly blank P field is accepted as it is. Only a value containing
                         ' Bosluk prompts, and it prompts whatever Dursun holds.
-                        If Len(Trim(Cozum(FmtSayaci, SatSayisi))) = 0 Then GoTo bitis123
+                        If Len(Trim(Cozum(FmtSayaci, SatSayisi))) = 0 Then GoTo bitis3
 
                         If InStr(Cozum(FmtSayaci, SatSayisi), Bosluk, CompareMethod.Binary) Then
 begin3:
@@ -320,15 +316,15 @@ begin3:
                             GoTo begin3
 continue3:
                             HtyTxt = "Lütfen yazınız" & LabelTmp
-                            Dim Gecici123 As String
-                            Gecici123 = InputBox(HtyTxt, "Okuma", Cozum(FmtSayaci, SatSayisi))
-                            If Len(Gecici123) = UZUN(FmtSayaci, SatSayisi) Then
-                                Cozum(FmtSayaci, SatSayisi) = Gecici123
+                            Dim Girilen As String
+                            Girilen = InputBox(HtyTxt, "Okuma", Cozum(FmtSayaci, SatSayisi))
+                            If Len(Girilen) = UZUN(FmtSayaci, SatSayisi) Then
+                                Cozum(FmtSayaci, SatSayisi) = Girilen
                             Else
-                                If Len(Gecici123) < UZUN(FmtSayaci, SatSayisi) Then
-                                    Cozum(FmtSayaci, SatSayisi) = Gecici123 & Space(UZUN(FmtSayaci, SatSayisi) - Len(Gecici123))
+                                If Len(Girilen) < UZUN(FmtSayaci, SatSayisi) Then
+                                    Cozum(FmtSayaci, SatSayisi) = Girilen & Space(UZUN(FmtSayaci, SatSayisi) - Len(Girilen))
                                 Else
-                                    Cozum(FmtSayaci, SatSayisi) = Mid(Gecici123, 1, UZUN(FmtSayaci, SatSayisi))
+                                    Cozum(FmtSayaci, SatSayisi) = Mid(Girilen, 1, UZUN(FmtSayaci, SatSayisi))
                                 End If
                             End If
                             Dim ToplaDur As Integer
@@ -337,14 +333,14 @@ continue3:
                             HtyTxt = HtyTxt & "Hayır : Onaylamıyorum hatalı kagit" & vbCr
                             HtyTxt = HtyTxt & "İptal : Tekrar düzelteceğim"
                             ToplaDur = MsgBox(HtyTxt, 3)
-                            If ToplaDur = 6 Then GoTo bitis123
+                            If ToplaDur = 6 Then GoTo bitis3
                             If ToplaDur = 7 Then
                                 no_problem = False
                                 GoTo icikontrolden
                             End If
                             If ToplaDur = 2 Then GoTo continue3
                         End If
-bitis123:
+bitis3:
                     Case "T"
                         ' A blank T field takes the next serial from Artan, left-padded with zeros
                         ' to UZUN; a longer serial keeps its first UZUN characters. With UZUN 5
@@ -424,8 +420,6 @@ bitis123:
                     ' name set; any matching record passes. The SQL Server and Oracle checks both
                     ' run when both providers are enabled.
                     If DogrulanacakAlan(FmtSayaci, SatSayisi) = "1" And SQLKullan And DogrulamaAlani <> "" Then
-                        Dim OkRcds As String
-                        OkRcds = Cozum(FmtSayaci, SatSayisi)
                         Dim KayitBulundu As Boolean = False
                         Dim SqlKomutu As New SqlClient.SqlCommand("Select * from " & DogrulamaTablosu & " where " & DogrulamaAlani & "=@Deger", SQLBaglantisiY)
                         SqlKomutu.Parameters.AddWithValue("@Deger", Cozum(FmtSayaci, SatSayisi))
@@ -440,8 +434,6 @@ bitis123:
                         End If
                     End If
                     If DogrulanacakAlan(FmtSayaci, SatSayisi) = "1" And OracleKullan And DogrulamaAlani <> "" Then
-                        Dim OkRcds As String
-                        OkRcds = Cozum(FmtSayaci, SatSayisi)
                         Dim KayitBulundu As Boolean = False
                         Dim Komut As New Oracle.DataAccess.Client.OracleCommand("Select * from " & DogrulamaTablosu & " where " & DogrulamaAlani & "=:Deger", OracleBaglantisi)
                         Komut.Parameters.Add("Deger", Cozum(FmtSayaci, SatSayisi))
@@ -457,8 +449,6 @@ bitis123:
                     End If
                 Else
                     If DogrulanacakAlan(FmtSayaci, SatSayisi) = "1" And SQLKullan And DogrulamaAlani <> "" Then
-                        Dim OkRcds As String
-                        OkRcds = Cozum(FmtSayaci, SatSayisi)
                         Dim KayitBulundu As Boolean = False
                         Dim SqlKomutu As New SqlClient.SqlCommand("Select * from " & DogrulamaTablosu & " where " & DogrulamaAlani & "=@Deger", SQLBaglantisiY)
                         SqlKomutu.Parameters.AddWithValue("@Deger", Cozum(FmtSayaci, SatSayisi))
@@ -485,17 +475,15 @@ begin4:
                             GoTo begin4
 continue4:
                             Dim MevcutDeger As String = Cozum(FmtSayaci, SatSayisi)
-                            If Trim(MevcutDeger) = "" Then
-                            End If
-                            Dim Gecici123 As String
-                            Gecici123 = InputBox("Lütfen yazınız " & LabelTmp, "Okuma", MevcutDeger)
-                            If Len(Gecici123) = UZUN(FmtSayaci, SatSayisi) Then
-                                Cozum(FmtSayaci, SatSayisi) = Gecici123
+                            Dim Girilen As String
+                            Girilen = InputBox("Lütfen yazınız " & LabelTmp, "Okuma", MevcutDeger)
+                            If Len(Girilen) = UZUN(FmtSayaci, SatSayisi) Then
+                                Cozum(FmtSayaci, SatSayisi) = Girilen
                             Else
-                                If Len(Gecici123) < UZUN(FmtSayaci, SatSayisi) Then
-                                    Cozum(FmtSayaci, SatSayisi) = Gecici123 & Space(UZUN(FmtSayaci, SatSayisi) - Len(Gecici123))
+                                If Len(Girilen) < UZUN(FmtSayaci, SatSayisi) Then
+                                    Cozum(FmtSayaci, SatSayisi) = Girilen & Space(UZUN(FmtSayaci, SatSayisi) - Len(Girilen))
                                 Else
-                                    Cozum(FmtSayaci, SatSayisi) = Mid(Gecici123, 1, UZUN(FmtSayaci, SatSayisi))
+                                    Cozum(FmtSayaci, SatSayisi) = Mid(Girilen, 1, UZUN(FmtSayaci, SatSayisi))
                                 End If
                             End If
                             Dim ToplaDur As Integer
@@ -514,8 +502,6 @@ continue4:
                         End If
                     End If
                     If DogrulanacakAlan(FmtSayaci, SatSayisi) = "1" And OracleKullan And DogrulamaAlani <> "" Then
-                        Dim OkRcds As String
-                        OkRcds = Cozum(FmtSayaci, SatSayisi)
                         Dim KayitBulundu As Boolean = False
                         Dim Komut As New Oracle.DataAccess.Client.OracleCommand("Select * from " & DogrulamaTablosu & " where " & DogrulamaAlani & "=:Deger", OracleBaglantisi)
                         Komut.Parameters.Add("Deger", Cozum(FmtSayaci, SatSayisi))
@@ -538,17 +524,15 @@ begin5:
                             GoTo begin5
 continue5:
                             Dim MevcutDeger As String = Cozum(FmtSayaci, SatSayisi)
-                            If Trim(MevcutDeger) = "" Then
-                            End If
-                            Dim Gecici123 As String
-                            Gecici123 = InputBox("Lütfen yazınız " & LabelTmp, "Okuma", MevcutDeger)
-                            If Len(Gecici123) = UZUN(FmtSayaci, SatSayisi) Then
-                                Cozum(FmtSayaci, SatSayisi) = Gecici123
+                            Dim Girilen As String
+                            Girilen = InputBox("Lütfen yazınız " & LabelTmp, "Okuma", MevcutDeger)
+                            If Len(Girilen) = UZUN(FmtSayaci, SatSayisi) Then
+                                Cozum(FmtSayaci, SatSayisi) = Girilen
                             Else
-                                If Len(Gecici123) < UZUN(FmtSayaci, SatSayisi) Then
-                                    Cozum(FmtSayaci, SatSayisi) = Gecici123 & Space(UZUN(FmtSayaci, SatSayisi) - Len(Gecici123))
+                                If Len(Girilen) < UZUN(FmtSayaci, SatSayisi) Then
+                                    Cozum(FmtSayaci, SatSayisi) = Girilen & Space(UZUN(FmtSayaci, SatSayisi) - Len(Girilen))
                                 Else
-                                    Cozum(FmtSayaci, SatSayisi) = Mid(Gecici123, 1, UZUN(FmtSayaci, SatSayisi))
+                                    Cozum(FmtSayaci, SatSayisi) = Mid(Girilen, 1, UZUN(FmtSayaci, SatSayisi))
                                 End If
                             End If
                             Dim ToplaDur As Integer

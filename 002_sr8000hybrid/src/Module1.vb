@@ -1,11 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports VB = Microsoft.VisualBasic
-Imports System.Drawing.Imaging
-Imports Oracle.DataAccess.Client
-Imports System.Data.SqlClient
-
 Partial Module Module1
 ''' <summary>
 ''' Copies the operator's choices from the Ayarlar and Sek_Oku screens into shared variables,
@@ -13,9 +8,6 @@ Partial Module Module1
 ''' AnaFolderAdi, one value per line.
 ''' </summary>
 Public Sub AyarKaydet(ByVal dosyaadiayar As String)
-        Dim maxsor3 As Integer
-
-        maxsor3 = 39
         ' Any runtime error from here on is skipped and the next line runs. If CSng or CInt fails
         ' on a blank or non-numeric box, that variable keeps its previous value. If the file
         ' cannot be opened, every PrintLine below fails: nothing is written, and the error is left
