@@ -108,7 +108,7 @@ Partial Module Module1
                                 ' used only when reader sensitivity is on and SkewKullanilsin is
                                 ' off, a flag separate from SkewVar.
                                 If MarkReaderHassasiyeti And Not SkewKullanilsin Then
-                                    Cozum(FmtSayaci, ii) = DecodeBoxesScaled(Dsat1(FmtSayaci, ii), Dsat2(FmtSayaci, ii), Dsut1(FmtSayaci, ii), Dsut2(FmtSayaci, ii), Density1(FmtSayaci, ii), Density2(FmtSayaci, ii), Konv(FmtSayaci, ii), VerticalFills(FmtSayaci, ii), SatInterval(FmtSayaci, ii), SutInterval(FmtSayaci, ii), DAnaliz(FmtSayaci, ii), Esik(FmtSayaci, ii))
+                                    Cozum(FmtSayaci, ii) = MYUSB_Kutu_Coz2(Dsat1(FmtSayaci, ii), Dsat2(FmtSayaci, ii), Dsut1(FmtSayaci, ii), Dsut2(FmtSayaci, ii), Density1(FmtSayaci, ii), Density2(FmtSayaci, ii), Konv(FmtSayaci, ii), VerticalFills(FmtSayaci, ii), SatInterval(FmtSayaci, ii), SutInterval(FmtSayaci, ii), DAnaliz(FmtSayaci, ii), Esik(FmtSayaci, ii))
                                 Else
                                     If a = "C" Then
                                         Cozum(FmtSayaci, ii) = YUSB_Kutu_Coz_Coklu(Dsat1(FmtSayaci, ii), Dsat2(FmtSayaci, ii), Dsut1(FmtSayaci, ii), Dsut2(FmtSayaci, ii), Density1(FmtSayaci, ii), Density2(FmtSayaci, ii), Konv(FmtSayaci, ii), VerticalFills(FmtSayaci, ii), SatInterval(FmtSayaci, ii), SutInterval(FmtSayaci, ii), DAnaliz(FmtSayaci, ii), Esik(FmtSayaci, ii), Param1(FmtSayaci, ii), Param2(FmtSayaci, ii))
@@ -118,7 +118,7 @@ Partial Module Module1
                                 End If
                             Case "KT"
                                 If MarkReaderHassasiyeti And Not SkewKullanilsin Then
-                                    Cozum(FmtSayaci, ii) = DecodeBoxesScaled(Dsat1(FmtSayaci, ii), Dsat2(FmtSayaci, ii), Dsut1(FmtSayaci, ii), Dsut2(FmtSayaci, ii), Density1(FmtSayaci, ii), Density2(FmtSayaci, ii), Konv(FmtSayaci, ii), VerticalFills(FmtSayaci, ii), SatInterval(FmtSayaci, ii), SutInterval(FmtSayaci, ii), DAnaliz(FmtSayaci, ii), Esik(FmtSayaci, ii))
+                                    Cozum(FmtSayaci, ii) = MYUSB_Kutu_Coz2(Dsat1(FmtSayaci, ii), Dsat2(FmtSayaci, ii), Dsut1(FmtSayaci, ii), Dsut2(FmtSayaci, ii), Density1(FmtSayaci, ii), Density2(FmtSayaci, ii), Konv(FmtSayaci, ii), VerticalFills(FmtSayaci, ii), SatInterval(FmtSayaci, ii), SutInterval(FmtSayaci, ii), DAnaliz(FmtSayaci, ii), Esik(FmtSayaci, ii))
                                 Else
                                     If a = "C" Then
                                         Cozum(FmtSayaci, ii) = YUSB_Kutu_Coz_Ters(Dsat1(FmtSayaci, ii), Dsat2(FmtSayaci, ii), Dsut1(FmtSayaci, ii), Dsut2(FmtSayaci, ii), Density1(FmtSayaci, ii), Density2(FmtSayaci, ii), Konv(FmtSayaci, ii), VerticalFills(FmtSayaci, ii), SatInterval(FmtSayaci, ii), SutInterval(FmtSayaci, ii), DAnaliz(FmtSayaci, ii), Esik(FmtSayaci, ii), OnArka(FmtSayaci, ii), Param1(FmtSayaci, ii), Param2(FmtSayaci, ii))
@@ -136,7 +136,7 @@ Partial Module Module1
                                     End If
                                 Else
                                     If MarkReaderHassasiyeti And Not SkewKullanilsin Then
-                                        Cozum(FmtSayaci, ii) = DecodeSideScaled(Dsat1(FmtSayaci, ii), Dsat2(FmtSayaci, ii), Dsut1(FmtSayaci, ii), Dsut2(FmtSayaci, ii), Density1(FmtSayaci, ii), Density2(FmtSayaci, ii), Konv(FmtSayaci, ii), VerticalFills(FmtSayaci, ii), SatInterval(FmtSayaci, ii), SutInterval(FmtSayaci, ii), DAnaliz(FmtSayaci, ii), Esik(FmtSayaci, ii))
+                                        Cozum(FmtSayaci, ii) = MYUSBYanCoz2(Dsat1(FmtSayaci, ii), Dsat2(FmtSayaci, ii), Dsut1(FmtSayaci, ii), Dsut2(FmtSayaci, ii), Density1(FmtSayaci, ii), Density2(FmtSayaci, ii), Konv(FmtSayaci, ii), VerticalFills(FmtSayaci, ii), SatInterval(FmtSayaci, ii), SutInterval(FmtSayaci, ii), DAnaliz(FmtSayaci, ii), Esik(FmtSayaci, ii))
                                     Else
                                         Cozum(FmtSayaci, ii) = YUSBYanCoz(Dsat1(FmtSayaci, ii), Dsat2(FmtSayaci, ii), Dsut1(FmtSayaci, ii), Dsut2(FmtSayaci, ii), Density1(FmtSayaci, ii), Density2(FmtSayaci, ii), Konv(FmtSayaci, ii), VerticalFills(FmtSayaci, ii), SatInterval(FmtSayaci, ii), SutInterval(FmtSayaci, ii), DAnaliz(FmtSayaci, ii), Esik(FmtSayaci, ii), OnArka(FmtSayaci, ii), Param1(FmtSayaci, ii), Param2(FmtSayaci, ii))
                                     End If

@@ -1505,7 +1505,7 @@ Module Module8000
     ''' <summary>
     ''' Row decoder on the wider scale, with the same conversion as MYUSBDikCoz2.
     ''' </summary>
-    Function DecodeSideScaled(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer) As String
+    Function MYUSBYanCoz2(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer) As String
         Dim c As Integer
         Dim i_name As Short
         Dim see As Integer
@@ -1686,7 +1686,7 @@ Module Module8000
             sozcuk = sozcuk & eski
         Next j
 
-        DecodeSideScaled = sozcuk
+        MYUSBYanCoz2 = sozcuk
 
     End Function
 
@@ -1694,7 +1694,7 @@ Module Module8000
     ''' Box decoder using the MarkInfo.columns row width and Bosluk as the filler. YogAlt and YogUst
     ''' are used as given, not scaled.
     ''' </summary>
-    Function DecodeBoxesScaled(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer) As String
+    Function MYUSB_Kutu_Coz2(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer) As String
         Dim i As Integer
         Dim p1 As Integer
         Dim p2 As Integer
@@ -1789,7 +1789,7 @@ Module Module8000
             End If
         End While
 
-        DecodeBoxesScaled = kutuekle
+        MYUSB_Kutu_Coz2 = kutuekle
     End Function
 
     ''' <summary>
