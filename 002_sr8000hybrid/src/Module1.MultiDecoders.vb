@@ -1,6 +1,6 @@
 Partial Module Module1
 
-    'Kutu Bölütlerini kullanmadan yoðunluk yapalým. tüm kutu yoðun ise onu yaz. o halde yoðun olanlarý tespit et.
+    'Kutu Bölütlerini kullanmadan yoğunluk yapalım. tüm kutu yoğun ise onu yaz. o halde yoğun olanları tespit et.
 
     Function YUSB_Kutu_Coz_Coklu(ByVal x1 As Short, ByVal x2 As Short, ByVal y1 As Short, ByVal y2 As Short, ByVal YogAlt As Integer, ByVal YogUst As Integer, ByVal Cozx As String, ByVal YonuX As String, ByVal SatAralik As Integer, ByVal SutAralik As Integer, ByVal dinamik As Integer, ByVal esigi As Integer, ByVal Par1 As String, ByVal Par2 As String) As String
         ' Decodes a block of boxes in row order and returns one character per box read above
@@ -74,7 +74,7 @@ Partial Module Module1
                 If e > CutoffLevel Then
                     If esigi = 0 Then
 
-                        'Yoðunluk En son kutu_coz subrutininde set ediliyor
+                        'Yoğunluk En son kutu_coz subrutininde set ediliyor
                         If e > y Then
 
                             If Mid$(cozyapilan, c, 1) <> " " Then
@@ -91,7 +91,7 @@ Partial Module Module1
 
                         End If
                     Else
-                        If e > y Then 'esik deðere gore bosugu ve yogunlugu karsilastirma
+                        If e > y Then 'esik değere gore bosugu ve yogunlugu karsilastirma
                             ' eskideger is never changed in this function, so this compares the
                             ' reading itself with esigi.
                             If Math.Abs(e - eskideger) > esigi Then
@@ -235,7 +235,7 @@ Partial Module Module1
 
                 If e > CutoffLevel Then
                     If esigi = 0 Then
-                        'Yoðunluk En son kutu_coz subrutininde set ediliyor
+                        'Yoğunluk En son kutu_coz subrutininde set ediliyor
                         If e > y Then
                             If Mid$(cozyapilan, c, 1) <> " " Then
                                 y = e
