@@ -231,11 +231,11 @@ Partial Friend Class Form1
 		'--------------------------------------------
 		' 1)ContFeed setting
 		'
-		' Feed timeout: 60sec(3328)
+		' Request: PE command, late stop and late reject
 		' Enable use document delay mode: 1
 
 		' 2)Start cont feed
-		iRet = SkDv_ReqContFeedSheet(hSkDevice, 3328, 1)
+		iRet = SkDv_ReqContFeedSheet(hSkDevice, SKDV_CONT_FEED_REQ_PE_CMD Or SKDV_CONT_FEED_REQ_LATE_STOP Or SKDV_CONT_FEED_REQ_LATE_REJECT, 1)
 		If iRet <> 0 Then
 			szMsg = "SkDv_ReqContFeedSheet"
 			GoTo ErrorExit

@@ -208,7 +208,7 @@ Public Class Sek_Oku
         If iRet = 0 Then iRet = SkDv_GetBcrConfEx(hSkDevice, BcrConf)
         BcrConf.iScanningSide = IIf(BarkodVar, 3, 0)
         If iRet = 0 Then iRet = SkDv_SetBcrConfEx(hSkDevice, BcrConf)
-        If iRet = 0 Then iRet = SkDv_ReqContFeedSheet(hSkDevice, 3328, 1)
+        If iRet = 0 Then iRet = SkDv_ReqContFeedSheet(hSkDevice, SKDV_CONT_FEED_REQ_PE_CMD Or SKDV_CONT_FEED_REQ_LATE_STOP Or SKDV_CONT_FEED_REQ_LATE_REJECT, 1)
         If iRet = 0 Then
             Button2.Enabled = False
             Try
