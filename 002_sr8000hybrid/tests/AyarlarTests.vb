@@ -1,6 +1,6 @@
 Imports sr8000hybrid.My
 
-' The settings window's jobs (issue 3), each through the window as a user opens it.
+' The settings window's jobs, each through the window as a user opens it.
 <Collection("Program")>
 Public Class AyarlarTests
     Private Shared ReadOnly Klasor As String = Path.Combine(Path.GetTempPath(), "ayarlartest")

@@ -1,6 +1,6 @@
 Imports Oracle.DataAccess.Client
 
-' The settings window's jobs through the database client replacement (issue 5), on SQLite files
+' The settings window's jobs through the database client replacement, on SQLite files
 ' in a temporary folder named by SR8000_DB_DIR; the service is OKUMA.
 <Collection("Program")>
 Public Class OracleJobsTests

@@ -1,6 +1,6 @@
 Imports System.Drawing.Imaging
 
-' The licence dialog and the image resize window (issue 8), each through its buttons. The modal
+' The licence dialog and the image resize window, each through its buttons. The modal
 ' boxes they open are answered from a timer, as a user would answer them.
 <Collection("Program")>
 Public Class SifreAlResimlerTests

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports System.Threading
 Imports sr8000hybrid.My
 
-' The SQL jobs (issue 4) against the SQL server stand-in, which the tests start on a free port.
+' The SQL jobs against the SQL server stand-in, which the tests start on a free port.
 <Collection("Program")>
 Public Class SqlJobsTests
     Private Shared ReadOnly Sunucu As String, VeriKlasoru As String
